@@ -4,7 +4,7 @@ Module FunctionModule
     Public rootPath As String
     Public Const DEFAULT_NOTE_TYPE As String = "*.txt"
     Public Const BADNODE_DEFAULTPID As Long = -2 '默认|系统错误分支名称
-    Public LANGUAGE_FILE_PATH As String = Application.StartupPath & "\lang"
+    Public LANGUAGE_FILE_PATH As String = Application.StartupPath & "/lang"
     Public regRoot As Microsoft.Win32.RegistryKey   '注册表信息
     '默认软件界面字体
     Public Const DEFAULT_INTERFACE_FONT_NAME As String = "Courier New"

@@ -496,6 +496,7 @@ Partial Public Class NoteBook
         '
         'lstFav
         '
+        Me.lstFav.AllowDrop = True
         Me.lstFav.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)

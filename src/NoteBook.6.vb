@@ -214,6 +214,36 @@ Partial Public Class NoteBook
         Next
         Return False
     End Function
+    ''' <summary>
+    ''' Opens the note in a tab of its own, or selects its tab when it is open already.
+    ''' </summary>
+    Private Sub OpenNote(ByVal id As Long, ByVal isNew As Boolean)
+        If isNoteOpened(id) Then Exit Sub
+        Dim row As DataRow = FindNoteRow(tblNotes, id)
+        Dim viewer As BaseViewer
+        If row("type") = "*.htm" Or row("type") = "*.html" Then
+            viewer = New HtmlViewer
+        Else
+            viewer = New PlainTextViewer
+        End If
+        viewer.connData = connData
+        viewer.DisplayNote(row("name"), id, row("pid"), row("AddDate"), row("LastDate"), row("type"), row("Length"))
+        viewer.SourceText = New NoteData(connData).GetNoteText(id)
+        ' Loading the text marked the note changed; it is not.
+        viewer.isChanged = False
+        viewer.pnlChange.Text = ""
+        Dim pageNote As New NoteTabPage
+        pageNote.viewer = viewer
+        pageNote.isNew = isNew
+        pageNote.Text = viewer.MakeShortName()
+        pageNote.ToolTipText = viewer.pnlName.Text
+        viewer.Dock = DockStyle.Fill
+        pageNote.Controls.Add(viewer)
+        Viewers.TabPages.Add(pageNote)
+        Viewers.SelectedTab = pageNote
+        If TypeOf viewer Is HtmlViewer Then CType(viewer, HtmlViewer).ViewIt()
+        SetTitle()
+    End Sub
     Private Sub mnuOpenNote_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenNote.Click
         OpenNote(CType(Tree.SelectedNode, NoteNode).nid, False)
     End Sub
@@ -369,6 +399,8 @@ Partial Public Class NoteBook
         Dim cate As CateNode
         Dim sCurName As String
         Dim sCurID As String
+        ' -2: no category was picked, and the dialog has already said so.
+        If e.pid = -2 Then Exit Sub
         sCurName = e.noteName
         sCurID = CStr(e.pid)
         cate = FindCateInTree(CLng(sCurID), rootNode)
@@ -607,10 +639,10 @@ Partial Public Class NoteBook
                 Else
                     .SetValue("MaxOrNot", False)
                 End If
-                .SetValue("left", Me.Location.X)
-                .SetValue("top", Me.Location.Y)
-                .SetValue("width", Me.Size.Width)
-                .SetValue("height", Me.Size.Height)
+                .SetValue("Left", Me.Location.X)
+                .SetValue("Top", Me.Location.Y)
+                .SetValue("Width", Me.Size.Width)
+                .SetValue("Height", Me.Size.Height)
             End With
             regGeneral = SReg.OpenSubKey(rootPath & "\Setting\General", True)
             With regGeneral

@@ -139,7 +139,7 @@ Partial Public Class NoteBook
         If regKeyFilters.GetValue("Script", True) = True Then
             Filters.Add(FILTER_SCRIPT)
         End If
-        If regKeyFilters.GetValue("image", True) = True Then
+        If regKeyFilters.GetValue("Image", True) = True Then
             Filters.Add(FILTER_IMAGE)
         End If
         If regKeyFilters.GetValue("Object", True) = True Then
@@ -153,7 +153,7 @@ Partial Public Class NoteBook
         End If
         If regKeyFilters.GetValue("UseUserFilter", True) = True Then
             For i = 0 To regKeyOtherFilters.ValueCount() - 1
-                Filters.Add(regKeyOtherFilters.GetValue("Filter" + (i - 5).ToString, ""))
+                Filters.Add(regKeyOtherFilters.GetValue("Filter" + i.ToString, ""))
             Next
         End If
         Return Filters
@@ -189,6 +189,14 @@ Partial Public Class NoteBook
             node = e.Data.GetData("MyNode")
             AddToFavList(node.nid)
         End If
+    End Sub
+
+    Private Sub lstFav_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstFav.DragEnter
+        If e.Data.GetDataPresent("MyNode", False) Then e.Effect = DragDropEffects.Copy
+    End Sub
+
+    Private Sub Tree_ItemDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles Tree.ItemDrag
+        Tree.DoDragDrop(New DataObject("MyNode", e.Item), DragDropEffects.Copy)
     End Sub
 
     Private Sub mnuFavOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFavOpen.Click
@@ -361,7 +369,7 @@ Partial Public Class NoteBook
             Dim riEndPisition As Integer
             Dim riWidth As Integer
             Dim riProbableWidth As Integer
-            riStartPosition = filePath.LastIndexOf("\") + 1
+            riStartPosition = filePath.LastIndexOfAny("\/".ToCharArray) + 1
             riEndPisition = filePath.LastIndexOf(".")
             riWidth = filePath.Length - riStartPosition
             riProbableWidth = filePath.Length - riEndPisition

@@ -110,7 +110,7 @@ Partial Public Class NoteBook
                        "Provider=Microsoft.Jet.OLEDB.4.0;" _
                              & "Password=""""" _
                              & ";User ID=Admin" _
-                             & ";Data Source=" & Application.StartupPath & "\data\NotesData.mdb" _
+                             & ";Data Source=" & Application.StartupPath & "/data/NotesData.mdb" _
                              & ";Mode=Share Deny None;Extended Properties=""""" _
                              & ";Jet OLEDB:System database="""";Jet OLEDB:Registry Path=""""" _
                              & ";Jet OLEDB:Database Password=""""" _
@@ -230,8 +230,8 @@ Partial Public Class NoteBook
     ''' </summary>
     Private Sub InitTreeNodes(ByVal rootNode As MyNode)
         If Me.rootNode Is rootNode Then
-            cateColor = Color.FromArgb(regColor.GetValue("TreeCategoryColor", Color.White.ToArgb))
-            noteColor = Color.FromArgb(regColor.GetValue("TreeNoteColor", Color.White.ToArgb))
+            cateColor = Color.FromArgb(regColor.GetValue("TreeCategoryColor", Color.Black.ToArgb))
+            noteColor = Color.FromArgb(regColor.GetValue("TreeNoteColor", Color.Blue.ToArgb))
             ' Nodes were created before these colours were read, so every node is recoloured here.
             Me.rootNode.BackColor = Me.rootNode.TreeView.BackColor
         End If

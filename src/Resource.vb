@@ -234,11 +234,11 @@ Module Resource
         ' remains if that read throws, and then it is never used.
         Dim languageHash As New Hashtable
         Try
-            ' The path is LANGUAGE_FILE_PATH, a backslash and the trimmed name, so a name of "
-            ' de.txt " reads LANGUAGE_FILE_PATH\de.txt. A Nothing name throws here inside the Try,
+            ' The path is LANGUAGE_FILE_PATH, a slash and the trimmed name, so a name of "
+            ' de.txt " reads LANGUAGE_FILE_PATH/de.txt. A Nothing name throws here inside the Try,
             ' so it ends in the same message as a missing file.
             languageHash = FileTools.ReadTxtFileToHashTable( _
-                                LANGUAGE_FILE_PATH + "\" + langFileName.Trim, "utf-8")
+                                LANGUAGE_FILE_PATH + "/" + langFileName.Trim, "utf-8")
 
             ' Each assignment reads and writes only its own field, so the order of these lines
             ' carries no meaning. A new text field must be added both to the declarations above

@@ -5,7 +5,7 @@ Imports System.IO
 Public Class frmBackup
     Inherits System.Windows.Forms.Form
 
-    Private Const BACKUP_INITIAL_FILENAME = "\backup\NoteBookBackup.mdb"
+    Private Const BACKUP_INITIAL_FILENAME = "/backup/NoteBookBackup.mdb"
 
 #Region " Windows 窗体设计器生成的代码 "
 
@@ -39,7 +39,7 @@ Public Class frmBackup
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         Dim m_bufLength As Int64 = 65536
         Dim byBuffer(m_bufLength - 1) As Byte
-        Dim srcFile As String = Application.StartupPath & "/data/notesData.mdb"
+        Dim srcFile As String = Application.StartupPath & "/data/NotesData.mdb"
         Dim SourceFS As FileStream = New FileStream(srcFile, FileMode.Open)
         Dim NumBytesToRead As Int64
         Dim order As MsgBoxResult

@@ -131,7 +131,7 @@ Public Class frmSetting
                 cstNote.Color = Color.FromArgb(CInt(.GetValue("TreeNoteColor", Color.Blue.ToArgb)))
                 cstTreeBack.Color = Color.FromArgb(CInt(.GetValue("TreeBackColor", Color.White.ToArgb)))
                 cstListFore.Color = Color.FromArgb(CInt(.GetValue("ListForeColor", Color.Black.ToArgb)))
-                cstListBack.Color = Color.FromArgb(CInt(.GetValue("listbackcolor", Color.White.ToArgb)))
+                cstListBack.Color = Color.FromArgb(CInt(.GetValue("ListBackColor", Color.White.ToArgb)))
             End With
 
             '过滤器
@@ -217,9 +217,9 @@ Public Class frmSetting
             .SetValue("TreeNoteColor", cstNote.Color.ToArgb)
             .SetValue("TreeBackColor", cstTreeBack.Color.ToArgb)
             .SetValue("ListForeColor", cstListFore.Color.ToArgb)
-            ' This value name must match the one read in frmSetting_Load. Registry value names
-            ' ignore case.
-            .SetValue("listbackcolor", cstListBack.Color.ToArgb)
+            ' This value name must match the one read in frmSetting_Load and InitSoftware. Registry
+            ' value names are matched with their case off Windows.
+            .SetValue("ListBackColor", cstListBack.Color.ToArgb)
         End With
 
         '过滤器
@@ -301,9 +301,9 @@ Public Class frmSetting
     End Sub
 
     Private Sub ClearTemp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearTempFile.Click
-        ' Only *.htm files in TEMP under the startup folder are deleted. The message appears only
+        ' Only *.htm files in Temp under the startup folder are deleted. The message appears only
         ' when DeleteFileIn returns True.
-        Dim sTempPath As String = Application.StartupPath + "/TEMP"
+        Dim sTempPath As String = Application.StartupPath + "/Temp"
         If ToolKits.FileTools.DeleteFileIn(sTempPath, "*.htm") Then
             MsgBox(Resource.SETTING_GENERAL_CLEAR_TEMP_FILE_SUCCESS, , Resource.SOFTWARE_NAME)
         End If
