@@ -71,7 +71,7 @@ Public Class DlgSaveNote
         InitDialog()
     End Sub
 
-    Private Sub SaveNewNote_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub SaveNewNote_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.VisibleChanged
         ' Rebuilt from the table on each activation, picking up rows changed while hidden. Set
         ' treePath before showing.
         nRootNode.Nodes.Clear()

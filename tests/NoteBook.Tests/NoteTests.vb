@@ -1,0 +1,95 @@
+''' <summary>Jobs 3, 4 and 12: notes in their editors.</summary>
+Public Class NoteTests
+    <Fact>
+    Public Sub NewNoteIsEditedAndSavedIntoTheCategoryPickedInTheSaveDialog()
+        Using b As New Bench()
+            b.Main.mnuNewPlain.PerformClick()
+            Dim page As NoteBook.NoteTabPage = b.Main.Viewers.SelectedTab
+            Assert.True(page.isNew)
+            Dim id As Long = CLng(b.Viewer().pnlID.Text)
+            b.Viewer().txtSource.Text = "hello" & vbCrLf & "world"
+            Assert.Equal(NoteBook.Resource.BASE_VIEWER_STATUS_CHANGED_FLAG, b.Viewer().pnlChange.Text)
+            Assert.Equal("12", b.Viewer().pnlLength.Text)
+            b.Answer(Sub(f)
+                         Dim tree As TreeView = Bench.Find(Of TreeView)(f)
+                         tree.SelectedNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Home")
+                         Bench.Find(Of TextBox)(f).Text = "Shopping"
+                         Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick()
+                     End Sub)
+            b.Main.mnuSave.PerformClick()
+            Assert.False(page.isNew)
+            Assert.Equal("Shopping", page.Text)
+            Assert.Equal("Home(0,2)", b.Node("Home").Text)
+            Assert.NotNull(b.Node("Home", "Shopping"))
+            Assert.Equal(3L, Bench.Execute("SELECT pid FROM Notes WHERE id = " & id))
+            Assert.Equal("hello" & vbCrLf & "world", Bench.Execute("SELECT NoteText FROM Notes WHERE id = " & id))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ANewNoteClosedWithoutSavingLeavesNoRow()
+        Using b As New Bench()
+            b.Main.mnuNewPlain.PerformClick()
+            Dim id As Long = CLng(b.Viewer().pnlID.Text)
+            Assert.Equal(1L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE id = " & id))
+            b.Viewer().txtSource.Text = "draft"
+            Dim said As New List(Of String)
+            b.AnswerBox(DialogResult.No, said)
+            b.Main.mnuClose.PerformClick()
+            Assert.Contains(NoteBook.Resource.ASK_FOR_SAVE_MODIFY, said(0))
+            Assert.Equal(0, b.Main.Viewers.TabCount)
+            Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE id = " & id))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnOpenedNoteIsRenamedAndSaved()
+        Using b As New Bench()
+            b.SelectNode("Work", "Plan")
+            b.Main.mnuOpenNote.PerformClick()
+            Assert.Equal("first plan", b.Viewer().txtSource.Text)
+            Assert.False(b.Viewer().isChanged)
+            b.AnswerInput("Plan B")
+            b.Main.mnuRenameNote.PerformClick()
+            b.Viewer().txtSource.AppendText(" and more")
+            b.Main.mnuSaveAll.PerformClick()
+            Assert.False(b.Viewer().isChanged)
+            Assert.Equal("Plan B", b.Node("Work", "Plan B").Text)
+            Assert.Equal("first plan and more", Bench.Execute("SELECT NoteText FROM Notes WHERE id = 10"))
+            Assert.Equal("Plan B", Bench.Execute("SELECT name FROM Notes WHERE id = 10"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheSearchDialogTakesItsTextsFromTheLanguageFileAndSelectsWhatItFinds()
+        Using b As New Bench()
+            b.SelectNode("Work", "Plan")
+            b.Main.mnuOpenNote.PerformClick()
+            Bench.Pump()
+            Dim box As ControlsLib.ExTextBox = b.Viewer().txtSource
+            Dim dialog As ControlsLib.DlgSearchString = box.dlgSearchString
+            Assert.Equal(NoteBook.Resource.SEARCH_BTN_NEXT, dialog.SEARCH_BTN_NEXT)
+            dialog.Show()
+            Bench.Pump()
+            Assert.NotNull(Bench.Find(Of Button)(dialog, NoteBook.Resource.SEARCH_BTN_NEXT))
+            Bench.Find(Of TextBox)(dialog).Text = "plan"
+            Bench.Find(Of Button)(dialog, NoteBook.Resource.SEARCH_BTN_SEARCH).PerformClick()
+            Assert.Equal(6, box.SelectionStart)
+            Assert.Equal(4, box.SelectionLength)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnHtmlNoteShowsInTheBrowserFromItsTempFile()
+        Using b As New Bench()
+            b.SelectNode("Work", "Page")
+            b.Main.mnuOpenNote.PerformClick()
+            Bench.Pump()
+            Assert.IsType(Of NoteBook.HtmlViewer)(b.Viewer())
+            Dim temp As String = IO.Path.Combine(Bench.Home, "Temp", "11.htm")
+            Assert.True(IO.File.Exists(temp))
+            Dim browser As AxSHDocVw.AxWebBrowser = Bench.Find(Of AxSHDocVw.AxWebBrowser)(b.Viewer())
+            Assert.Contains("<b>hi</b>", Bench.Find(Of TextBox)(browser).Text)
+        End Using
+    End Sub
+End Class
