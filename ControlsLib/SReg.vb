@@ -12,7 +12,7 @@ Public Class SReg
     ''' </summary>
     Public Shared Function RegisterSoftwareName(ByVal name As String) As String
         Try
-            Registry.CurrentUser.CreateSubKey("Software\" & name).Close()
+            Registry.CurrentUser.CreateSubKey("Software\" & name)
             Return "Software\" & name
         Catch ex As Exception
             Return ""

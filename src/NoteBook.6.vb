@@ -666,6 +666,8 @@ Partial Public Class NoteBook
             ' the flag is left unchanged.
             regCommon.SetValue("ExitNormally", True)
 
+            ' Mono raises Closing again from Application.Exit, which would come back here.
+            RemoveHandler Me.Closing, AddressOf NoteBook_Closing
             Application.Exit()
         End If
         NotifyIcon.Dispose()

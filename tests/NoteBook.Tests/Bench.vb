@@ -29,6 +29,8 @@ Public Class Bench
         "INSERT INTO Notes VALUES (12, 'List', 3, '*.txt', 1, '2004-01-01 00:00:00', '2004-01-01 00:00:00', 9, 'milk, tea');"
     ''' <summary>Texts of dialogs that opened with no answer waiting; they were cancelled.</summary>
     Public Unexpected As New List(Of String)
+    ''' <summary>Exceptions that reached the message loop; the test fails on them.</summary>
+    Private ReadOnly errors As New List(Of Exception)
 
     Private ReadOnly answers As New Queue(Of Action(Of Form))
     Private ReadOnly answered As New List(Of Form)
@@ -42,23 +44,39 @@ Public Class Bench
     Public Sub New(Optional ByVal sql As String = SEED, Optional ByVal prepare As Action(Of RegistryKey) = Nothing, Optional ByVal start As Boolean = True)
         For Each folder As String In New String() {"data", "lang"}
             Directory.CreateDirectory(Path.Combine(Home, folder))
-            For Each source As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, folder))
-                File.Copy(source, Path.Combine(Home, folder, Path.GetFileName(source)), True)
-            Next
+            If Path.GetFullPath(Home).TrimEnd("/"c) <> Path.GetFullPath(AppDomain.CurrentDomain.BaseDirectory).TrimEnd("/"c) Then
+                For Each source As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, folder))
+                    File.Copy(source, Path.Combine(Home, folder, Path.GetFileName(source)), True)
+                Next
+            End If
         Next
         If sql <> "" Then Execute(sql)
         For Each folder As String In New String() {"Temp", "backup"}
             If Directory.Exists(Path.Combine(Home, folder)) Then Directory.Delete(Path.Combine(Home, folder), True)
         Next
-        Registry.CurrentUser.DeleteSubKeyTree(KEY, False)
+        ClearKey(Registry.CurrentUser.CreateSubKey(KEY))
         Registry.CurrentUser.CreateSubKey(KEY & "\common").SetValue("ExitNormally", True)
         If prepare IsNot Nothing Then prepare(Registry.CurrentUser.CreateSubKey(KEY))
+        AddHandler Application.ThreadException, AddressOf OnThreadException
         answerTimer.Start()
         If start Then
             Main = New NoteBook.NoteBook
             Main.Show()
             Pump()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the values of a key and its subkeys. The keys stay: Mono marks a deleted key's
+    ''' handle and fails when the same path is opened again in this process.
+    ''' </summary>
+    Private Shared Sub ClearKey(ByVal key As RegistryKey)
+        For Each name As String In key.GetValueNames()
+            key.DeleteValue(name)
+        Next
+        For Each name As String In key.GetSubKeyNames()
+            ClearKey(key.OpenSubKey(name, True))
+        Next
     End Sub
 
     ''' <summary>Runs SQL on the program's data file while the program has it closed.</summary>
@@ -100,7 +118,7 @@ Public Class Bench
                        f.DialogResult = DialogResult.Cancel
                    Else
                        Find(Of TextBox)(f).Text = text
-                       f.DialogResult = DialogResult.OK
+                       CType(f.AcceptButton, Button).PerformClick()
                    End If
                End Sub)
     End Sub
@@ -122,7 +140,6 @@ Public Class Bench
     End Sub
 
     Private Sub answerTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles answerTimer.Tick
-        answered.RemoveAll(Function(f) Not f.Visible)
         For Each f As Form In Application.OpenForms
             If f.Modal AndAlso f.Visible AndAlso Not answered.Contains(f) Then
                 ' A dialog settles (is activated) before it is answered.
@@ -130,17 +147,10 @@ Public Class Bench
                 If Date.Now < seen(f).AddMilliseconds(150) Then Exit For
                 seen.Remove(f)
                 answered.Add(f)
-                IO.File.AppendAllText("/tmp/bench.log", Date.Now.ToString("HH:mm:ss.fff") & " " & answers.Count & " " & AllText(f) & vbLf)
+                AddHandler f.VisibleChanged, AddressOf Forget
                 ' Posted, not run here, so that a dialog the answer opens is answered in turn.
                 If answers.Count > 0 Then
-                    Dim act = answers.Dequeue()
-                    f.BeginInvoke(New Action(Sub()
-                                                 Try
-                                                     act(f)
-                                                 Catch ex As Exception
-                                                     IO.File.AppendAllText("/tmp/bench.log", ex.ToString() & vbLf)
-                                                 End Try
-                                             End Sub))
+                    f.BeginInvoke(answers.Dequeue(), f)
                 Else
                     Unexpected.Add(AllText(f))
                     f.DialogResult = DialogResult.Cancel
@@ -172,6 +182,12 @@ Public Class Bench
         Return CType(Main.Viewers.SelectedTab, NoteBook.NoteTabPage).viewer
     End Function
 
+    ''' <summary>A dialog that is hidden may be shown again, and is answered again then.</summary>
+    Private Sub Forget(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler CType(sender, Form).VisibleChanged, AddressOf Forget
+        answered.Remove(CType(sender, Form))
+    End Sub
+
     ''' <summary>The first control of a type on a form, searched in depth.</summary>
     Public Shared Function Find(Of T As Control)(ByVal parent As Control, Optional ByVal text As String = Nothing) As T
         For Each c As Control In parent.Controls
@@ -194,11 +210,17 @@ Public Class Bench
         Return text
     End Function
 
+    Private Sub OnThreadException(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        errors.Add(e.Exception)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        RemoveHandler Application.ThreadException, AddressOf OnThreadException
         answerTimer.Stop()
         For Each f As Form In New ArrayList(Application.OpenForms)
             f.Dispose()
         Next
         Pump(50)
+        If errors.Count > 0 Then Throw New AggregateException(errors)
     End Sub
 End Class

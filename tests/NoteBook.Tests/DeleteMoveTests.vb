@@ -1,0 +1,72 @@
+''' <summary>Jobs 5 and 6: deleting and moving notes and categories.</summary>
+Public Class DeleteMoveTests
+    <Fact>
+    Public Sub ADeletedNoteLeavesTheTreeTheTableAndItsOpenTab()
+        Using b As New Bench()
+            b.SelectNode("Work", "Plan")
+            b.Main.mnuOpenNote.PerformClick()
+            b.SelectNode("Work", "Plan")
+            b.AnswerBox(DialogResult.Yes)
+            b.Main.mnuDelete.PerformClick()
+            Assert.Null(b.Node("Work", "Plan"))
+            Assert.Equal(0, b.Main.Viewers.TabCount)
+            Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE id = 10"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ADeletedCategoryTakesItsNotesAndTheRootIsRefused()
+        Using b As New Bench()
+            b.SelectNode("Home")
+            b.AnswerBox(DialogResult.Yes)
+            b.Main.mnuDelete.PerformClick()
+            Assert.Null(b.Node("Home"))
+            Assert.Equal("Root(1,0)", b.Main.Tree.Nodes(0).Text)
+            Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Category WHERE ID = 3"))
+            Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE pid = 3"))
+
+            Dim said As New List(Of String)
+            b.Main.Tree.SelectedNode = b.Main.Tree.Nodes(0)
+            b.AnswerBox(DialogResult.Yes)
+            b.AnswerBox(DialogResult.OK, said)
+            b.Main.mnuDelete.PerformClick()
+            Assert.Contains(NoteBook.Resource.REMOVE_ROOT, said(0))
+            Assert.Equal(1L, Bench.Execute("SELECT COUNT(*) FROM Category WHERE ID = 1"))
+        End Using
+    End Sub
+
+    ''' <summary>Picks a category of the save dialog's tree by its path of names and says OK.</summary>
+    Public Shared Function PickCategory(ByVal ParamArray names() As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim tree As TreeView = Bench.Find(Of TreeView)(f)
+                   Dim node As TreeNode = tree.Nodes(0)
+                   For Each name As String In names
+                       node = node.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = name)
+                   Next
+                   tree.SelectedNode = node
+                   Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub ANoteMovesToTheCategoryPickedAndACategoryNotOntoItself()
+        Using b As New Bench()
+            b.SelectNode("Work", "Plan")
+            b.Answer(PickCategory("Home"))
+            b.Main.mnuMoveTo.PerformClick()
+            Assert.Null(b.Node("Work", "Plan"))
+            Assert.NotNull(b.Node("Home", "Plan"))
+            Assert.Equal("Work(1,1)", b.Node("Work").Text)
+            Assert.Equal("Home(0,2)", b.Node("Home").Text)
+            Assert.Equal(3L, Bench.Execute("SELECT pid FROM Notes WHERE id = 10"))
+
+            Dim said As New List(Of String)
+            b.SelectNode("Work")
+            b.Answer(PickCategory("Work"))
+            b.AnswerBox(DialogResult.OK, said)
+            b.Main.mnuMoveTo.PerformClick()
+            Assert.Contains(NoteBook.Resource.DIALOG_SAVE_MOVE_TO_WRONG_NODE, said(0))
+            Assert.Equal(1L, Bench.Execute("SELECT PID FROM Category WHERE ID = 2"))
+        End Using
+    End Sub
+End Class

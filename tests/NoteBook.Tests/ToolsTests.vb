@@ -1,0 +1,130 @@
+Imports System.IO
+Imports Microsoft.Win32
+
+''' <summary>Jobs 13 to 17: backup, settings, about, the tree view, exit and the test bench form.</summary>
+Public Class ToolsTests
+    <Fact>
+    Public Sub BackupCopiesTheDatabaseAndAsksBeforeOverwriting()
+        Using b As New Bench()
+            Dim target As String = Path.Combine(Bench.Home, "backup", "NoteBookBackup.mdb")
+            Dim said As New List(Of String)
+            b.Answer(Sub(f) Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick())
+            b.AnswerBox(DialogResult.OK, said)
+            b.Main.mnuBackup.PerformClick()
+            Assert.Contains(NoteBook.Resource.BACKUP_OK, said(0))
+            Assert.Equal(File.ReadAllBytes(Path.Combine(Bench.Home, "data", "NotesData.mdb")), File.ReadAllBytes(target))
+
+            File.WriteAllText(target, "old")
+            b.Answer(Sub(f)
+                         Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick()
+                         f.Close()
+                     End Sub)
+            b.AnswerBox(DialogResult.No, said)
+            b.Main.mnuBackup.PerformClick()
+            Assert.Contains(NoteBook.Resource.BACKUP_FILE_EXIST, said(1))
+            Assert.Equal("old", File.ReadAllText(target))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SettingsAreSavedAndAppliedAtOnce()
+        Using b As New Bench()
+            b.SelectNode("Work", "Page")
+            b.Main.mnuOpenNote.PerformClick()
+            b.Answer(Sub(f)
+                         Dim settings As NoteBook.frmSetting = f
+                         settings.cmbLang.Text = "English,[en]"
+                         settings.cstTreeBack.Color = Color.Linen
+                         settings.cstBackColor.Color = Color.Honeydew
+                         settings.tbcSetting.SelectedTab = settings.tbpFilter
+                         settings.btnAdd.PerformClick()
+                         settings.btnOk.PerformClick()
+                     End Sub)
+            b.AnswerInput("<b>")
+            b.Main.mnuSetting.PerformClick()
+            Assert.Equal("Favourate", b.Main.tbpFav.Text)
+            Assert.Equal(Color.Linen.ToArgb, b.Main.Tree.BackColor.ToArgb)
+            Assert.Equal(Color.Honeydew.ToArgb, b.Viewer().txtSource.BackColor.ToArgb)
+            Dim filters As RegistryKey = Registry.CurrentUser.OpenSubKey(Bench.KEY & "\Setting\Filters\OtherFilters")
+            Assert.Equal("<b>", filters.GetValue("Filter0"))
+            ' Filter Note is the last item of the tab menu.
+            b.Main.mnuViewer.MenuItems(b.Main.mnuViewer.MenuItems.Count - 1).PerformClick()
+            Assert.Equal("hi</b>", b.Viewer().txtSource.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClearingTemporaryFilesEmptiesTheTempFolder()
+        Using b As New Bench()
+            b.SelectNode("Work", "Page")
+            b.Main.mnuOpenNote.PerformClick()
+            Assert.NotEmpty(Directory.GetFiles(Path.Combine(Bench.Home, "Temp"), "*.htm"))
+            Dim said As New List(Of String)
+            b.Answer(Sub(f)
+                         CType(f, NoteBook.frmSetting).btnClearTempFile.PerformClick()
+                         f.Close()
+                     End Sub)
+            b.AnswerBox(DialogResult.OK, said)
+            b.Main.mnuSetting.PerformClick()
+            Assert.Contains(NoteBook.Resource.SETTING_GENERAL_CLEAR_TEMP_FILE_SUCCESS, said(0))
+            Assert.Empty(Directory.GetFiles(Path.Combine(Bench.Home, "Temp"), "*.htm"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheAboutBoxAndTheTreeViewToggle()
+        Using b As New Bench()
+            Dim said As New List(Of String)
+            b.AnswerBox(DialogResult.Cancel, said)
+            b.Main.mnuAboutMe.PerformClick()
+            Assert.StartsWith(NoteBook.Resource.ABOUT_TITLE, said(0))
+            Assert.Contains(NoteBook.Resource.SOFTWARE_NAME, said(0))
+
+            b.Main.mnuViewTree.PerformClick()
+            Assert.False(b.Main.pnlLeft.Visible)
+            Assert.False(b.Main.mnuViewTree.Checked)
+            b.Main.mnuViewTree.PerformClick()
+            Assert.True(b.Main.pnlLeft.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExitSavesTheTreeCountsTheLayoutAndACleanExit()
+        Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("common").SetValue("ExitNormally", False))
+            b.SelectNode("Work")
+            b.AnswerInput("Drafts")
+            b.Main.mnuNewCate.PerformClick()
+            b.Main.mnuExit.PerformClick()
+            Bench.Pump()
+            Assert.Equal(2L, Bench.Execute("SELECT SubCates FROM Category WHERE ID = 2"))
+            Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey(Bench.KEY)
+            Assert.Equal("True", key.OpenSubKey("common").GetValue("ExitNormally"))
+            Assert.Equal("Root(2,0)\Work(2,2)", key.OpenSubKey("Setting\General").GetValue("TreeStartPath"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithHideWhenXTheWindowGoesToTheTrayAndComesBack()
+        Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("Setting\General").SetValue("HideWhenX", True))
+            b.Main.Close()
+            Bench.Pump()
+            Assert.False(b.Main.IsDisposed)
+            Assert.False(b.Main.ShowInTaskbar)
+            b.Main.GetType().GetMethod("NotifyIcon_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main, New Object() {b.Main.NotifyIcon, EventArgs.Empty})
+            Assert.True(b.Main.ShowInTaskbar)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheTestBenchFormShowsATestPageInTheBrowser()
+        Using b As New Bench(start:=False)
+            Dim form As New NoteBook.Test_main
+            form.Show()
+            form.Button1.PerformClick()
+            Bench.Pump()
+            Assert.True(File.Exists(Path.Combine(Bench.Home, "Temp", "BrowserTest.htm")))
+            Dim browser As AxSHDocVw.AxWebBrowser = Application.OpenForms.Cast(Of Form).Select(Function(f) Bench.Find(Of AxSHDocVw.AxWebBrowser)(f)).First(Function(c) c IsNot Nothing)
+            Assert.Contains("Browser test", Bench.Find(Of TextBox)(browser).Text)
+        End Using
+    End Sub
+End Class
