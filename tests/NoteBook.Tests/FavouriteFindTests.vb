@@ -12,6 +12,9 @@ Public Class FavouriteFindTests
             b.Main.mnuAddToFav.PerformClick()
             Assert.Equal(New String() {"List", "Plan"}, Items(b.Main.lstFav))
             Assert.Equal(True, Bench.Execute("SELECT isFav FROM Notes WHERE id = 10"))
+            b.SelectNode("Home", "List")
+            b.Main.mnuAddToFav.PerformClick()
+            Assert.Equal(New String() {"List", "Plan"}, Items(b.Main.lstFav))
 
             b.Main.lstFav.SelectedIndex = 1
             b.Main.mnuFavOpen.PerformClick()

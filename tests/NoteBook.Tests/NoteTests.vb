@@ -93,3 +93,75 @@ Public Class NoteTests
         End Using
     End Sub
 End Class
+
+''' <summary>The rules notes rest on: ids, the save dialog's refusal, closing, filters.</summary>
+Public Class NoteRuleTests
+    <Fact>
+    Public Sub NewNotesTakeIdsAboveTheLargestAndNeverTheSameTwice()
+        Using b As New Bench()
+            b.Main.mnuNewPlain.PerformClick()
+            b.Main.mnuNewHtml.PerformClick()
+            Dim ids = b.Main.Viewers.TabPages.Cast(Of NoteBook.NoteTabPage).Select(Function(p) CLng(p.viewer.pnlID.Text)).ToArray()
+            Assert.Equal(13L, ids(0))
+            Assert.Equal(14L, ids(1))
+            Assert.IsType(Of NoteBook.HtmlViewer)(b.Viewer())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ANoteOpensByDoubleClickOrEnterAndOnlyOnce()
+        Using b As New Bench()
+            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            b.SelectNode("Home", "List")
+            b.Main.GetType().GetMethod("Tree_DoubleClick", flags).Invoke(b.Main, New Object() {b.Main.Tree, EventArgs.Empty})
+            b.SelectNode("Work", "Plan")
+            b.Main.GetType().GetMethod("Tree_KeyUp", flags).Invoke(b.Main, New Object() {b.Main.Tree, New KeyEventArgs(Keys.Enter)})
+            b.SelectNode("Home", "List")
+            b.Main.GetType().GetMethod("Tree_DoubleClick", flags).Invoke(b.Main, New Object() {b.Main.Tree, EventArgs.Empty})
+            Assert.Equal(2, b.Main.Viewers.TabCount)
+            Assert.Equal("12", b.Viewer().pnlID.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ANewNoteIsNotSavedWhenNoCategoryIsPicked()
+        Using b As New Bench()
+            b.Main.mnuNewPlain.PerformClick()
+            Dim id As Long = CLng(b.Viewer().pnlID.Text)
+            b.Viewer().txtSource.Text = "text"
+            Dim said As New List(Of String)
+            b.Answer(Sub(f)
+                         Bench.Find(Of TreeView)(f).SelectedNode = Nothing
+                         Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick()
+                         Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_CANCEL).PerformClick()
+                     End Sub)
+            b.AnswerBox(DialogResult.OK, said)
+            b.Main.mnuSave.PerformClick()
+            Assert.Contains(NoteBook.Resource.DIALOG_DID_NOT_SELECT_CATE, said(0))
+            Assert.True(CType(b.Main.Viewers.SelectedTab, NoteBook.NoteTabPage).isNew)
+            Assert.Equal(-2L, Bench.Execute("SELECT pid FROM Notes WHERE id = " & id))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelKeepsAChangedNoteOpenAndLongNamesAreShortenedOnTabs()
+        Using b As New Bench()
+            b.SelectNode("Work", "Plan")
+            b.Main.mnuOpenNote.PerformClick()
+            b.AnswerInput("Plan for the next year")
+            b.Main.mnuRenameNote.PerformClick()
+            Assert.Equal("Plan for...", b.Main.Viewers.SelectedTab.Text)
+            b.AnswerBox(DialogResult.Cancel)
+            b.Main.mnuClose.PerformClick()
+            Assert.Equal(1, b.Main.Viewers.TabCount)
+            Assert.Equal("Plan", Bench.Execute("SELECT name FROM Notes WHERE id = 10"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheHtmlFilterRemovesTagsInAnyCaseAcrossLines()
+        Dim patterns As New ArrayList From {NoteBook.FunctionModule.FILTER_SCRIPT, NoteBook.FunctionModule.FILTER_IMAGE, NoteBook.FunctionModule.FILTER_IFRAME, ""}
+        Dim text As String = "<img src=a.png>ok<SCRIPT type=x>" & vbCrLf & "run()</script><Iframe src=b></IFRAME>!"
+        Assert.Equal("ok!", New NoteBook.HtmlFilter().Filter(text, patterns))
+    End Sub
+End Class
