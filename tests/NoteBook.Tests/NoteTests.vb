@@ -159,6 +159,37 @@ Public Class NoteRuleTests
     End Sub
 
     <Fact>
+    Public Sub SearchHonoursCaseAndGoesOnThroughTheOtherOpenNotes()
+        Using b As New Bench()
+            b.SelectNode("Work", "Plan")
+            b.Main.mnuOpenNote.PerformClick()
+            Dim plan As ControlsLib.ExTextBox = b.Viewer().txtSource
+            b.SelectNode("Home", "List")
+            b.Main.mnuOpenNote.PerformClick()
+            Dim list As ControlsLib.ExTextBox = b.Viewer().txtSource
+            Bench.Pump()
+            Dim dialog As ControlsLib.DlgSearchString = plan.dlgSearchString
+            dialog.Show()
+            Bench.Pump()
+            Dim said As New List(Of String)
+            Bench.Find(Of TextBox)(dialog).Text = "Plan"
+            Bench.Find(Of CheckBox)(dialog, NoteBook.Resource.SEARCH_LABEL_CASE_SENSITIVE).Checked = True
+            b.AnswerBox(DialogResult.OK, said)
+            Bench.Find(Of Button)(dialog, NoteBook.Resource.SEARCH_BTN_SEARCH).PerformClick()
+            Assert.Contains(NoteBook.Resource.SEARCH_FAILED, said(0))
+
+            Bench.Find(Of TextBox)(dialog).Text = "tea"
+            Bench.Find(Of RadioButton)(dialog, NoteBook.Resource.SEARCH_LABEL_ALL_DOC).Checked = True
+            Bench.Find(Of Button)(dialog, NoteBook.Resource.SEARCH_BTN_SEARCH).PerformClick()
+            Assert.Equal("12", b.Viewer().pnlID.Text)
+            Assert.Equal(6, list.SelectionStart)
+            b.AnswerBox(DialogResult.OK, said)
+            Bench.Find(Of Button)(dialog, NoteBook.Resource.SEARCH_BTN_NEXT).PerformClick()
+            Assert.Contains(NoteBook.Resource.SEARCH_COMPLETE, said(1))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheHtmlFilterRemovesTagsInAnyCaseAcrossLines()
         Dim patterns As New ArrayList From {NoteBook.FunctionModule.FILTER_SCRIPT, NoteBook.FunctionModule.FILTER_IMAGE, NoteBook.FunctionModule.FILTER_IFRAME, ""}
         Dim text As String = "<img src=a.png>ok<SCRIPT type=x>" & vbCrLf & "run()</script><Iframe src=b></IFRAME>!"
