@@ -570,7 +570,8 @@ Partial Public Class NoteBook
     Private Function CloseNotes() As Boolean
         Dim curTabPage As NoteTabPage
         If Viewers.TabPages.Count > 0 Then
-            For Each curTabPage In Viewers.TabPages
+            ' A copy: CloseNote removes tabs, and Mono's collection does not hold still for that.
+            For Each curTabPage In New ArrayList(Viewers.TabPages)
                 If Not CloseNote(curTabPage) Then
                     Return False
                 End If

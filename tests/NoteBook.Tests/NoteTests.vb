@@ -190,6 +190,25 @@ Public Class NoteRuleTests
     End Sub
 
     <Fact>
+    Public Sub CloseAllAsksForEveryChangedNote()
+        Using b As New Bench()
+            For Each path As String() In {New String() {"Work", "Plan"}, New String() {"Home", "List"}}
+                b.SelectNode(path)
+                b.Main.mnuOpenNote.PerformClick()
+                b.Viewer().txtSource.AppendText("!")
+            Next
+            Dim said As New List(Of String)
+            b.AnswerBox(DialogResult.Yes, said)
+            b.AnswerBox(DialogResult.No, said)
+            b.Main.mnuCloseAll.PerformClick()
+            Assert.Equal(2, said.Count)
+            Assert.Equal(0, b.Main.Viewers.TabCount)
+            Assert.Equal("first plan!", Bench.Execute("SELECT NoteText FROM Notes WHERE id = 10"))
+            Assert.Equal("milk, tea", Bench.Execute("SELECT NoteText FROM Notes WHERE id = 12"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheHtmlFilterRemovesTagsInAnyCaseAcrossLines()
         Dim patterns As New ArrayList From {NoteBook.FunctionModule.FILTER_SCRIPT, NoteBook.FunctionModule.FILTER_IMAGE, NoteBook.FunctionModule.FILTER_IFRAME, ""}
         Dim text As String = "<img src=a.png>ok<SCRIPT type=x>" & vbCrLf & "run()</script><Iframe src=b></IFRAME>!"
