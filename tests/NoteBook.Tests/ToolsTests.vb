@@ -36,6 +36,8 @@ Public Class ToolsTests
                          settings.cmbLang.Text = "English,[en]"
                          settings.cstTreeBack.Color = Color.Linen
                          settings.cstBackColor.Color = Color.Honeydew
+                         settings.cstListBack.Color = Color.Azure
+                         settings.ckbImage.Checked = False
                          settings.tbcSetting.SelectedTab = settings.tbpFilter
                          settings.btnAdd.PerformClick()
                          settings.btnOk.PerformClick()
@@ -45,11 +47,13 @@ Public Class ToolsTests
             Assert.Equal("Favourate", b.Main.tbpFav.Text)
             Assert.Equal(Color.Linen.ToArgb, b.Main.Tree.BackColor.ToArgb)
             Assert.Equal(Color.Honeydew.ToArgb, b.Viewer().txtSource.BackColor.ToArgb)
+            Assert.Equal(Color.Azure.ToArgb, b.Main.lstFav.BackColor.ToArgb)
             Dim filters As RegistryKey = Registry.CurrentUser.OpenSubKey(Bench.KEY & "\Setting\Filters\OtherFilters")
             Assert.Equal("<b>", filters.GetValue("Filter0"))
+            b.Viewer().txtSource.Text = "<img src=a.png><b>hi</b>"
             ' Filter Note is the last item of the tab menu.
             b.Main.mnuViewer.MenuItems(b.Main.mnuViewer.MenuItems.Count - 1).PerformClick()
-            Assert.Equal("hi</b>", b.Viewer().txtSource.Text)
+            Assert.Equal("<img src=a.png>hi</b>", b.Viewer().txtSource.Text)
         End Using
     End Sub
 
