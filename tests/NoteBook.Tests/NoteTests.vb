@@ -99,8 +99,9 @@ Public Class NoteRuleTests
     <Fact>
     Public Sub NewNotesTakeIdsAboveTheLargestAndNeverTheSameTwice()
         Using b As New Bench()
-            b.Main.mnuNewPlain.PerformClick()
-            b.Main.mnuNewHtml.PerformClick()
+            ' The toolbar's New button, then the HTML item of its drop-down.
+            b.Main.GetType().GetMethod("tlbMain_ButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main, New Object() {b.Main.tlbMain, New ToolBarButtonClickEventArgs(b.Main.tbbNew)})
+            b.Main.mnuNew.MenuItems(1).PerformClick()
             Dim ids = b.Main.Viewers.TabPages.Cast(Of NoteBook.NoteTabPage).Select(Function(p) CLng(p.viewer.pnlID.Text)).ToArray()
             Assert.Equal(13L, ids(0))
             Assert.Equal(14L, ids(1))
