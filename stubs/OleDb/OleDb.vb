@@ -170,21 +170,19 @@ Namespace Global.System.Data.OleDb
         Public Property SelectCommand As OleDbCommand
 
         Public Function Fill(table As DataTable) As Integer
-            Using cmd As SqliteCommand = SelectCommand.MakeInner()
-                Inner.SelectCommand = cmd
-                Try
-                    Return Inner.Fill(table)
-                Finally
-                    Inner.SelectCommand = Nothing
-                End Try
-            End Using
+            Return WithSelect(Function() Inner.Fill(table))
         End Function
 
         Public Function Update(table As DataTable) As Integer
+            Return WithSelect(Function() Inner.Update(table))
+        End Function
+
+        ''' <summary>Runs work with the inner adapter given a fresh select command, disposed after.</summary>
+        Private Function WithSelect(work As Func(Of Integer)) As Integer
             Using cmd As SqliteCommand = SelectCommand.MakeInner()
                 Inner.SelectCommand = cmd
                 Try
-                    Return Inner.Update(table)
+                    Return work()
                 Finally
                     Inner.SelectCommand = Nothing
                 End Try
