@@ -2,8 +2,9 @@ Imports System.Text.RegularExpressions
 
 ''' <summary>
 ''' The search dialog of an ExTextBox. It looks for a word in its own box or, across all the
-''' ExTextBox controls of the same window, from its box on. Search starts from the beginning, Next
-''' from the end of the current selection. Set the strings before showing it.
+''' ExTextBox controls of the same window, from its box on and round once to the ones before it.
+''' Search starts from the beginning, Next from the end of the current selection. Set the strings
+''' before showing it.
 ''' </summary>
 Public Class DlgSearchString
     Inherits Form
@@ -242,12 +243,17 @@ Public Class DlgSearchString
 
     ''' <summary>
     ''' The boxes to search, in order: box alone, or box and the ExTextBox controls that follow it
-    ''' in its window.
+    ''' in its window, where those before this dialog's own box follow the last one.
     ''' </summary>
     Private Function GetSearchBoxes(ByVal box As ExTextBox) As ArrayList
         Dim boxes As New ArrayList
         If rdbAllDoc.Checked AndAlso Not box.TopLevelControl Is Nothing Then
             CollectBoxes(box.TopLevelControl, boxes)
+            Dim first As Integer = boxes.IndexOf(nEditor)
+            If first > 0 Then
+                boxes.AddRange(boxes.GetRange(0, first))
+                boxes.RemoveRange(0, first)
+            End If
             Dim index As Integer = boxes.IndexOf(box)
             If index >= 0 Then
                 boxes.RemoveRange(0, index)

@@ -73,7 +73,8 @@ Public Class DlgSaveNote
 
     Private Sub SaveNewNote_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.VisibleChanged
         ' Rebuilt from the table on each activation, picking up rows changed while hidden. Set
-        ' treePath before showing.
+        ' treePath before showing. Not on hiding, which keeps the category picked for SaveNote.
+        If Not Visible Then Exit Sub
         nRootNode.Nodes.Clear()
         InitTree(nRootNode, nTblCates)
         nRootNode.GetSubNodeViaPath(treePath)

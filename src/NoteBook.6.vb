@@ -135,6 +135,7 @@ Partial Public Class NoteBook
         If UpdateTable(tblCates, tblNotes) = 3 Then
             ' DecreParent runs before note.Remove, while the parent link still exists.
             DecreParent(note)
+            CType(note.Parent, CateNode).SetTitle()
             For Each pageNote In Viewers.TabPages
                 ' The viewer id is compared as a number, so the tab showing this note is closed
                 ' along with the row.
@@ -181,6 +182,8 @@ Partial Public Class NoteBook
             For Each nd In childNodes
                 If nd.isCate Then
                     DelCate(nd)
+                Else
+                    DelNote(nd)
                 End If
             Next
         End If
@@ -431,6 +434,8 @@ Partial Public Class NoteBook
                 End If
             Case Global.NoteBook.DlgSaveNote.ActionType.CopyNote
             Case Global.NoteBook.DlgSaveNote.ActionType.MoveNote
+                ' The chosen category may not be loaded in the tree yet: load the path to it.
+                cate = rootNode.GetSubNodeViaPath(DlgSaveNote.Tree.SelectedNode.FullPath)
                 ' Moving a node into the category with the same id is refused.
                 If node.nid <> cate.nid Then
                     MoveNode(node, cate)
@@ -456,8 +461,9 @@ Partial Public Class NoteBook
             DlgSaveNote.Text = curTabPage.viewer.pnlName.Text
             DlgSaveNote.MaxNoteNameLength = 128
             DlgSaveNote.action = Global.NoteBook.DlgSaveNote.ActionType.NewNote
+            isSaveNewNoteComplete = False
             DlgSaveNote.ShowDialog()
-            ' This returns whatever the last SaveNote event left in the flag.
+            ' This returns what this dialog's SaveNote event left in the flag.
             Return isSaveNewNoteComplete
         Else
             curTabPage.viewer.Save(tblNotes)
@@ -543,7 +549,6 @@ Partial Public Class NoteBook
                         Viewers.TabPages.Remove(curTabPage)
                     Else
                         MsgBox(RESOURCE.SAVE_FAILED)
-                        curTabPage.isNew = False
                     End If
                 Case MsgBoxResult.No
                     Viewers.SelectedTab.Focus()
@@ -656,7 +661,7 @@ Partial Public Class NoteBook
             End With
         End If
     End Sub
-    Private Sub ExitApp()
+    Private Function ExitApp() As Boolean
         ' Or does not short-circuit, so CloseNotes runs even when no tab is selected. Saving the
         ' tree and registry happens only if no tab remains open or every tab closed.
         If Viewers.SelectedTab Is Nothing Or CloseNotes() Then
@@ -669,11 +674,11 @@ Partial Public Class NoteBook
 
             ' Mono raises Closing again from Application.Exit, which would come back here.
             RemoveHandler Me.Closing, AddressOf NoteBook_Closing
+            NotifyIcon.Dispose()
             Application.Exit()
+            Return True
         End If
-        NotifyIcon.Dispose()
-        Me.NotifyIcon.Visible = False
-    End Sub
+    End Function
 
     Private Sub NoteBook_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         regGeneral = SReg.OpenSubKey(rootPath & "\setting\General", True)
@@ -685,7 +690,7 @@ Partial Public Class NoteBook
             Me.ShowInTaskbar = False
             e.Cancel = True
         Else
-            ExitApp()
+            e.Cancel = Not ExitApp()
         End If
     End Sub
 

@@ -9,6 +9,7 @@ Public Class DeleteMoveTests
             b.AnswerBox(DialogResult.Yes)
             b.Main.mnuDelete.PerformClick()
             Assert.Null(b.Node("Work", "Plan"))
+            Assert.Equal("Work(1,1)", b.Node("Work").Text)
             Assert.Equal(0, b.Main.Viewers.TabCount)
             Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE id = 10"))
         End Using
@@ -24,6 +25,12 @@ Public Class DeleteMoveTests
             Assert.Equal("Root(1,0)", b.Main.Tree.Nodes(0).Text)
             Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Category WHERE ID = 3"))
             Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE pid = 3"))
+            ' Work holds a subcategory and notes beside it.
+            b.SelectNode("Work")
+            b.AnswerBox(DialogResult.Yes)
+            b.Main.mnuDelete.PerformClick()
+            Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes"))
+            Assert.Equal("Root(0,0)", b.Main.Tree.Nodes(0).Text)
 
             Dim said As New List(Of String)
             b.Main.Tree.SelectedNode = b.Main.Tree.Nodes(0)
@@ -50,14 +57,22 @@ Public Class DeleteMoveTests
 
     <Fact>
     Public Sub ANoteMovesToTheCategoryPickedAndACategoryNotOntoItself()
-        Using b As New Bench()
+        Using b As New Bench(Bench.SEED & "INSERT INTO Category VALUES (5, 4, 'Later', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 0, 0);" &
+                             "UPDATE Category SET SubCates = 1 WHERE ID = 4;")
+            ' Later is not loaded in the tree until Work is expanded.
+            b.SelectNode("Home", "List")
+            b.Answer(PickCategory("Work", "Ideas", "Later"))
+            b.Main.mnuMoveTo.PerformClick()
+            Assert.Equal(5L, Bench.Execute("SELECT pid FROM Notes WHERE id = 12"))
+            Assert.Equal("Later(0,1)", b.Node("Work", "Ideas", "Later").Text)
+            Assert.NotNull(b.Node("Work", "Ideas", "Later", "List"))
             b.SelectNode("Work", "Plan")
             b.Answer(PickCategory("Home"))
             b.Main.mnuMoveTo.PerformClick()
             Assert.Null(b.Node("Work", "Plan"))
             Assert.NotNull(b.Node("Home", "Plan"))
             Assert.Equal("Work(1,1)", b.Node("Work").Text)
-            Assert.Equal("Home(0,2)", b.Node("Home").Text)
+            Assert.Equal("Home(0,1)", b.Node("Home").Text)
             Assert.Equal(3L, Bench.Execute("SELECT pid FROM Notes WHERE id = 10"))
 
             Dim said As New List(Of String)

@@ -145,6 +145,32 @@ Public Class NoteRuleTests
     End Sub
 
     <Fact>
+    Public Sub ANewNoteWhoseSaveDialogIsCancelledStaysOpenAndNew()
+        Using b As New Bench()
+            ' A new note saved first, so that an earlier dialog's result is at hand.
+            b.Main.mnuNewPlain.PerformClick()
+            b.Answer(DeleteMoveTests.PickCategory("Home"))
+            b.Main.mnuSave.PerformClick()
+            b.Main.mnuNewPlain.PerformClick()
+            Dim page As NoteBook.NoteTabPage = b.Main.Viewers.SelectedTab
+            Dim id As Long = CLng(b.Viewer().pnlID.Text)
+            b.Viewer().txtSource.Text = "Third note body"
+            Dim said As New List(Of String)
+            b.AnswerBox(DialogResult.Yes)
+            b.Answer(Sub(f) Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_CANCEL).PerformClick())
+            b.AnswerBox(DialogResult.OK, said)
+            b.Main.mnuCloseAll.PerformClick()
+            Assert.Contains(NoteBook.Resource.SAVE_FAILED, said(0))
+            Assert.Same(page, b.Main.Viewers.SelectedTab)
+            Assert.Equal("Third note body", b.Viewer().txtSource.Text)
+            Assert.True(page.isNew)
+            b.Answer(DeleteMoveTests.PickCategory("Work"))
+            b.Main.mnuSave.PerformClick()
+            Assert.Equal(2L, Bench.Execute("SELECT pid FROM Notes WHERE id = " & id))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CancelKeepsAChangedNoteOpenAndLongNamesAreShortenedOnTabs()
         Using b As New Bench()
             b.SelectNode("Work", "Plan")
@@ -187,6 +213,16 @@ Public Class NoteRuleTests
             b.AnswerBox(DialogResult.OK, said)
             Bench.Find(Of Button)(dialog, NoteBook.Resource.SEARCH_BTN_NEXT).PerformClick()
             Assert.Contains(NoteBook.Resource.SEARCH_COMPLETE, said(1))
+
+            ' From the last tab, the search goes round to the tabs before it.
+            dialog = list.dlgSearchString
+            dialog.Show()
+            Bench.Pump()
+            Bench.Find(Of TextBox)(dialog).Text = "first"
+            Bench.Find(Of RadioButton)(dialog, NoteBook.Resource.SEARCH_LABEL_ALL_DOC).Checked = True
+            Bench.Find(Of Button)(dialog, NoteBook.Resource.SEARCH_BTN_SEARCH).PerformClick()
+            Assert.Equal("10", b.Viewer().pnlID.Text)
+            Assert.Equal(0, plan.SelectionStart)
         End Using
     End Sub
 

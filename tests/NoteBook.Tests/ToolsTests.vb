@@ -108,6 +108,21 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub CancelAtCloseByXKeepsTheWindowTheNoteAndTheTrayIcon()
+        Using b As New Bench()
+            b.SelectNode("Work", "Plan")
+            b.Main.mnuOpenNote.PerformClick()
+            b.Viewer().txtSource.AppendText("!")
+            b.AnswerBox(DialogResult.Cancel)
+            b.Main.Close()
+            Bench.Pump()
+            Assert.False(b.Main.IsDisposed)
+            Assert.Equal("first plan!", b.Viewer().txtSource.Text)
+            Assert.True(b.Main.NotifyIcon.Visible)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WithHideWhenXTheWindowGoesToTheTrayAndComesBack()
         Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("Setting\General").SetValue("HideWhenX", True))
             b.Main.Close()
