@@ -162,6 +162,8 @@ Partial Public Class NoteBook
         End If
         ' The children are copied into an array first because DelNote and DelCate remove nodes
         ' from Category.Nodes, and enumerating that collection while it shrinks would fail.
+        ' Expanding loads the children of its subcategories, which their own deletes need.
+        Category.Expand()
         ReDim childNodes(Category.Nodes.Count - 1)
         Category.Nodes.CopyTo(childNodes, 0)
         ' With no subcategories, every child is treated as a note and passed to DelNote.

@@ -17,7 +17,9 @@ Public Class DeleteMoveTests
 
     <Fact>
     Public Sub ADeletedCategoryTakesItsNotesAndTheRootIsRefused()
-        Using b As New Bench()
+        Using b As New Bench(Bench.SEED & "INSERT INTO Category VALUES (5, 4, 'Later', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 0, 1);" &
+                             "UPDATE Category SET SubCates = 1 WHERE ID = 4;" &
+                             "INSERT INTO Notes VALUES (13, 'Memo', 5, '*.txt', 0, '2004-01-01 00:00:00', '2004-01-01 00:00:00', 4, 'memo');")
             b.SelectNode("Home")
             b.AnswerBox(DialogResult.Yes)
             b.Main.mnuDelete.PerformClick()
@@ -25,11 +27,12 @@ Public Class DeleteMoveTests
             Assert.Equal("Root(1,0)", b.Main.Tree.Nodes(0).Text)
             Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Category WHERE ID = 3"))
             Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE pid = 3"))
-            ' Work holds a subcategory and notes beside it.
+            ' Work holds a subcategory and notes beside it; Later, below, is not loaded yet.
             b.SelectNode("Work")
             b.AnswerBox(DialogResult.Yes)
             b.Main.mnuDelete.PerformClick()
             Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes"))
+            Assert.Equal(1L, Bench.Execute("SELECT COUNT(*) FROM Category"))
             Assert.Equal("Root(0,0)", b.Main.Tree.Nodes(0).Text)
 
             Dim said As New List(Of String)
