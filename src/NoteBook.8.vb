@@ -76,6 +76,8 @@ Partial Public Class NoteBook
         Next
 
         OpenCate(rootNode)
+        ' Clearing the tree dropped its selection; the root is selected again, as at start.
+        Tree.SelectedNode = rootNode
         rootNode.Expand()
     End Sub
 

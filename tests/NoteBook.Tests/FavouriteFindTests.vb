@@ -61,4 +61,17 @@ Public Class FavouriteFindTests
             Assert.Equal("11", b.Viewer().pnlID.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub OnAFreshStartTheFindTabIsDrawnAndGoSearchesFromTheRoot()
+        Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("common").DeleteValue("ExitNormally"))
+            b.Main.tbcLeft.SelectedTab = b.Main.tbpFinded
+            Bench.Pump()
+            Assert.NotNull(b.Main.btnGoFind.Image)
+            b.Main.txtKeyWord.Text = "Pa"
+            b.Main.ckbSubFolders.Checked = True
+            b.Main.btnGoFind.PerformClick()
+            Assert.Equal(New String() {"Page"}, Items(b.Main.lstFinded))
+        End Using
+    End Sub
 End Class
