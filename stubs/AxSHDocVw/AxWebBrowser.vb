@@ -21,6 +21,15 @@ Namespace AxSHDocVw
             Controls.Add(txtPage)
         End Sub
 
+        ''' <summary>
+        ''' Mono's multiline text box takes back its first height when its handle is made, after
+        ''' the docking has sized it; the page is laid out again once the handles are made.
+        ''' </summary>
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            PerformLayout()
+        End Sub
+
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
         End Sub
 

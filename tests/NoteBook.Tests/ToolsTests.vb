@@ -129,6 +129,7 @@ Public Class ToolsTests
             Assert.True(File.Exists(Path.Combine(Bench.Home, "Temp", "BrowserTest.htm")))
             Dim browser As AxSHDocVw.AxWebBrowser = Application.OpenForms.Cast(Of Form).Select(Function(f) Bench.Find(Of AxSHDocVw.AxWebBrowser)(f)).First(Function(c) c IsNot Nothing)
             Assert.Contains("Browser test", Bench.Find(Of TextBox)(browser).Text)
+            Assert.Equal(browser.ClientSize, Bench.Find(Of TextBox)(browser).Size)
         End Using
     End Sub
 End Class
