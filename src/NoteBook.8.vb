@@ -76,6 +76,7 @@ Partial Public Class NoteBook
         Next
 
         OpenCate(rootNode)
+        Tree.SelectedNode = rootNode
         rootNode.Expand()
     End Sub
 

@@ -36,6 +36,7 @@ Public Class StartRuleTests
                              Sub(key) key.CreateSubKey("common").SetValue("ExitNormally", False))
             Assert.Equal("Work(1,2)", b.Node("Work").Text)
             Assert.Equal(1L, Bench.Execute("SELECT SubCates FROM Category WHERE ID = 2"))
+            Assert.Same(b.Main.Tree.Nodes(0), b.Main.Tree.SelectedNode)
         End Using
     End Sub
 
