@@ -159,6 +159,7 @@ Partial Public Class NoteBook
                     Me.WindowState = FormWindowState.Maximized
                 Else
                     Me.WindowState = FormWindowState.Normal
+                    Me.StartPosition = FormStartPosition.Manual
                     Me.Location = New Point(.GetValue("Left", 160), .GetValue("Top", 160))
                     Me.Size = New System.Drawing.Size(.GetValue("Width", 700), .GetValue("Height", 480))
                 End If
