@@ -86,6 +86,7 @@ Partial Public Class NoteBook
     Private Sub mnuBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBackup.Click
         Dim backForm As New frmBackup
         backForm.ShowDialog()
+        backForm.Dispose()
 
         ' ShowDialog blocks, so the title is refreshed only after the backup form closes.
         SetTitle()
