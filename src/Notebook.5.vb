@@ -256,6 +256,8 @@ Partial Public Class NoteBook
     ''' regCommon and regSetting.
     ''' </summary>
     Private Sub NoteBook_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono raises Load again when ShowInTaskbar rebuilds the window, which would build it twice.
+        RemoveHandler MyBase.Load, AddressOf NoteBook_Load
         rootPath = SReg.RegisterSoftwareName(SOFTWARE_NAME)
         regRoot = SReg.OpenSubKey(rootPath, True)
 

@@ -116,6 +116,8 @@ Public Class ToolsTests
             Assert.False(b.Main.ShowInTaskbar)
             b.Main.GetType().GetMethod("NotifyIcon_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main, New Object() {b.Main.NotifyIcon, EventArgs.Empty})
             Assert.True(b.Main.ShowInTaskbar)
+            Bench.Pump()
+            Assert.Equal("Root(2,0)", Assert.Single(b.Main.Tree.Nodes).Text)
         End Using
     End Sub
 
