@@ -36,6 +36,7 @@ Partial Public Class NoteBook
             ' Only OK exports; any other result leaves everything unchanged.
             Select Case SaveFileDialog.ShowDialog
                 Case DialogResult.OK
+                    Environment.CurrentDirectory = IO.Path.GetDirectoryName(SaveFileDialog.FileName)
                     ExportNotes(CType(nodMe, CateNode))
                 Case DialogResult.None
             End Select

@@ -41,7 +41,7 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
-    Public Sub ANoteIsExportedToTheFileChosenAndACategorysNotesBesideTheProgram()
+    Public Sub ANoteIsExportedToTheFileChosenAndACategorysNotesToTheFolderChosen()
         Dim files As String = Folder()
         Using b As New Bench()
             b.SelectNode("Work", "Plan")
@@ -50,16 +50,16 @@ Public Class ImportExportTests
             Assert.Equal("first plan", File.ReadAllText(Path.Combine(files, "out.txt")))
 
             Dim current As String = Environment.CurrentDirectory
-            Environment.CurrentDirectory = files
+            Directory.CreateDirectory(Path.Combine(files, "cat"))
             Try
                 b.SelectNode("Work")
-                b.AnswerFiles(Path.Combine(files, "any"))
+                b.AnswerFiles(Path.Combine(files, "cat", "work_notes"))
                 b.Main.mnuExport.PerformClick()
             Finally
                 Environment.CurrentDirectory = current
             End Try
-            Assert.Equal("first plan", File.ReadAllText(Path.Combine(files, "Plan.txt")))
-            Assert.True(File.Exists(Path.Combine(files, "Page.htm")))
+            Assert.Equal("first plan", File.ReadAllText(Path.Combine(files, "cat", "Plan.txt")))
+            Assert.True(File.Exists(Path.Combine(files, "cat", "Page.htm")))
         End Using
     End Sub
 
