@@ -441,6 +441,7 @@ Partial Public Class NoteBook
         '
         'tbcLeft
         '
+        Me.tbcLeft.AllowDrop = True
         Me.tbcLeft.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)

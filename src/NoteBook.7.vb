@@ -199,6 +199,14 @@ Partial Public Class NoteBook
         Tree.DoDragDrop(New DataObject("MyNode", e.Item), DragDropEffects.Copy)
     End Sub
 
+    ' The page whose tab is under a drag comes forward, so a node can be dropped on lstFav.
+    Private Sub tbcLeft_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles tbcLeft.DragOver
+        Dim i As Integer
+        For i = 0 To tbcLeft.TabCount - 1
+            If tbcLeft.GetTabRect(i).Contains(tbcLeft.PointToClient(New Point(e.X, e.Y))) Then tbcLeft.SelectedIndex = i
+        Next
+    End Sub
+
     Private Sub mnuFavOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFavOpen.Click
 
         Dim nid As Long

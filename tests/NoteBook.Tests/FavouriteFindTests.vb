@@ -28,9 +28,13 @@ Public Class FavouriteFindTests
     End Sub
 
     <Fact>
-    Public Sub ATreeNodeDroppedOnTheListBecomesAFavourite()
+    Public Sub ATreeNodeDraggedToTheFavouritesTabAndDroppedOnTheListBecomesAFavourite()
         Using b As New Bench()
-            Dim drop As New DragEventArgs(New DataObject("MyNode", b.Node("Work", "Plan")), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
+            Dim tab As Rectangle = b.Main.tbcLeft.RectangleToScreen(b.Main.tbcLeft.GetTabRect(1))
+            Dim drop As New DragEventArgs(New DataObject("MyNode", b.Node("Work", "Plan")), 0, tab.X + 5, tab.Y + 5, DragDropEffects.Copy, DragDropEffects.None)
+            GetType(Control).GetMethod("OnDragOver", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main.tbcLeft, New Object() {drop})
+            Assert.Same(b.Main.tbpFav, b.Main.tbcLeft.SelectedTab)
+            Assert.True(b.Main.tbcLeft.AllowDrop)
             b.Main.GetType().GetMethod("lstFav_DragEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main, New Object() {b.Main.lstFav, drop})
             Assert.Equal(DragDropEffects.Copy, drop.Effect)
             Assert.True(b.Main.lstFav.AllowDrop)
