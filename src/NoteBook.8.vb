@@ -137,6 +137,9 @@ Partial Public Class NoteBook
     Private Sub SplitterMain_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplitterMain.DoubleClick
 
         pnlLeft.Visible = Not pnlLeft.Visible
+        ' Mono's splitter keeps the panel it found at its last layout; laid out again, it finds none
+        ' beside it while the panel is hidden, and so moves none and raises no SplitterMoved.
+        SplitterMain.PerformLayout()
         ' Visibility and the check mark each toggle, so they stay matched only if they start
         ' matched.
         mnuViewTree.Checked = Not mnuViewTree.Checked
