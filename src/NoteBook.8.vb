@@ -36,6 +36,7 @@ Partial Public Class NoteBook
             ' Only OK exports; any other result leaves everything unchanged.
             Select Case SaveFileDialog.ShowDialog
                 Case DialogResult.OK
+                    Environment.CurrentDirectory = IO.Path.GetDirectoryName(SaveFileDialog.FileName)
                     ExportNotes(CType(nodMe, CateNode))
                 Case DialogResult.None
             End Select
@@ -87,6 +88,7 @@ Partial Public Class NoteBook
     Private Sub mnuBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBackup.Click
         Dim backForm As New frmBackup
         backForm.ShowDialog()
+        backForm.Dispose()
 
         ' ShowDialog blocks, so the title is refreshed only after the backup form closes.
         SetTitle()
@@ -136,6 +138,9 @@ Partial Public Class NoteBook
     Private Sub SplitterMain_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplitterMain.DoubleClick
 
         pnlLeft.Visible = Not pnlLeft.Visible
+        ' Mono's splitter keeps the panel it found at its last layout; laid out again, it finds none
+        ' beside it while the panel is hidden, and so moves none and raises no SplitterMoved.
+        SplitterMain.PerformLayout()
         ' Visibility and the check mark each toggle, so they stay matched only if they start
         ' matched.
         mnuViewTree.Checked = Not mnuViewTree.Checked
