@@ -35,23 +35,25 @@ Module FunctionModule
     Public FILTER_IFRAME = "<[ ]*IFRAME([ ]*|[ ]+[^<>]*)>.*?<[ ]*/[ ]*IFRAME[ ]*>"
     Public FILTER_INPUT = "<[ ]*INPUT([ ]*|[ ]+[^<>]*)>"
 
-    Public Function GenerateID(ByVal tblNodes As DataTable) As Long
+    Public Function GenerateID(ByVal ParamArray tblNodes() As DataTable) As Long
         Dim sRoot As Microsoft.Win32.RegistryKey
         Dim commonKeyName As String = SReg.RegisterSoftwareName(Resource.SOFTWARE_NAME)
         sRoot = SReg.OpenSubKey(commonKeyName)
         Dim regCommon As Microsoft.Win32.RegistryKey
         regCommon = SReg.OpenSubKey(sRoot, "Common")
         GenerateID = regCommon.GetValue("NewID", -1)
-        ' With no NewID stored, numbering restarts above the table's largest id; a max id of 41
-        ' returns 42 and stores 43.
+        ' With no NewID stored, numbering restarts above the largest id of the tables handed in
+        ' (categories and notes share the numbers); a max id of 41 returns 42 and stores 43.
         If GenerateID = -1 Then
-            ' With an empty table mark stays -1, so 0 is returned and 1 is stored.
+            ' With empty tables mark stays -1, so 0 is returned and 1 is stored.
             Dim mark As Long = -1
             '获取表中最大id
-            For Each nRow As DataRow In tblNodes.Rows
-                If mark <= nRow("id") Then
-                    mark = nRow("id")
-                End If
+            For Each tblNode As DataTable In tblNodes
+                For Each nRow As DataRow In tblNode.Rows
+                    If mark <= nRow("id") Then
+                        mark = nRow("id")
+                    End If
+                Next
             Next
             regCommon.SetValue("NewID", mark + 2)
             Return mark + 1

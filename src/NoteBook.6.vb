@@ -257,7 +257,7 @@ Partial Public Class NoteBook
         Dim nname As String
         Dim row As DataRow
 
-        nid = GenerateID(tblNotes)
+        nid = GenerateID(tblCates, tblNotes)
         ' The default name counts open tabs, so it is not guaranteed to be unique among notes.
         nname = "New Note " & (Viewers.TabCount + 1).ToString
         row = tblNotes.NewRow
@@ -436,10 +436,13 @@ Partial Public Class NoteBook
                 End If
             Case Global.NoteBook.DlgSaveNote.ActionType.CopyNote
             Case Global.NoteBook.DlgSaveNote.ActionType.MoveNote
-                ' The chosen category may not be loaded in the tree yet: load the path to it.
-                cate = rootNode.GetSubNodeViaPath(DlgSaveNote.Tree.SelectedNode.FullPath)
-                ' Moving a node into the category with the same id is refused.
-                If node.nid <> cate.nid Then
+                ' The chosen category may not be loaded in the tree yet: load the path to it. It is
+                ' then found by its id, as a note or category of the same name may stand on the path.
+                If cate Is Nothing Then rootNode.GetSubNodeViaPath(DlgSaveNote.Tree.SelectedNode.FullPath)
+                cate = FindCateInTree(e.pid, rootNode)
+                ' Moving a node into the category with the same id, or into its own subcategory,
+                ' is refused.
+                If node.nid <> cate.nid And Not IsMySon(node, cate) Then
                     MoveNode(node, cate)
                 Else
                     MsgBox(RESOURCE.DIALOG_SAVE_MOVE_TO_WRONG_NODE, , RESOURCE.SOFTWARE_NAME)
@@ -463,6 +466,8 @@ Partial Public Class NoteBook
             DlgSaveNote.Text = curTabPage.viewer.pnlName.Text
             DlgSaveNote.MaxNoteNameLength = 128
             DlgSaveNote.action = Global.NoteBook.DlgSaveNote.ActionType.NewNote
+            ' The dialog's SaveNote saves the selected tab.
+            Viewers.SelectedTab = curTabPage
             isSaveNewNoteComplete = False
             DlgSaveNote.ShowDialog()
             ' This returns what this dialog's SaveNote event left in the flag.

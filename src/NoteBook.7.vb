@@ -414,7 +414,7 @@ Partial Public Class NoteBook
         '读入数据
         importStream = New StreamReader(filePath, Encoding.GetEncoding("gb2312"))
         noteText = importStream.ReadToEnd
-        nid = GenerateID(tblNotes)
+        nid = GenerateID(tblCates, tblNotes)
 
         '建立note行数据
         rowNewNote = tblNotes.NewRow

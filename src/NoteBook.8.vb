@@ -10,23 +10,15 @@ Partial Public Class NoteBook
 #Region "Export"
     Private Function ExportNotes(ByVal Category As CateNode)
         Dim nodTemp As MyNode
-        ' When nNotes is set, only the direct notes are exported and subcategories are skipped;
-        ' subcategories are walked recursively only when it is not.
-        If Category.nNotes Then
-            For Each nodTemp In Category.Nodes
-                If Not nodTemp.isCate Then
-                    ExportNote(CType(nodTemp, NoteNode))
-                End If
-            Next
-        Else
-            If Category.nSubCates Then
-                For Each nodTemp In Category.Nodes
-                    If nodTemp.isCate Then
-                        ExportNotes(CType(nodTemp, CateNode))
-                    End If
-                Next
+        ' Expanding loads the children of its subcategories, which their own exports need.
+        Category.Expand()
+        For Each nodTemp In Category.Nodes
+            If nodTemp.isCate Then
+                ExportNotes(CType(nodTemp, CateNode))
+            Else
+                ExportNote(CType(nodTemp, NoteNode))
             End If
-        End If
+        Next
     End Function
     Private Sub mnuExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExport.Click
         Dim nodMe As MyNode = Tree.SelectedNode

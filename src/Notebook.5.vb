@@ -196,6 +196,7 @@ Partial Public Class NoteBook
 
             End With
             pnlLeft.Visible = regGeneral.GetValue("TreeView", True)
+            mnuViewTree.Checked = regGeneral.GetValue("TreeView", True)
         End If
     End Sub
 
@@ -569,7 +570,7 @@ Partial Public Class NoteBook
         ' Reached by Cancel or an empty entry; nothing has been added to the table yet.
         If strNewCateName = "" Then Exit Sub
 
-        Dim NewID As Long = GenerateID(tblCates)
+        Dim NewID As Long = GenerateID(tblCates, tblNotes)
         Dim rowCate As DataRow
         rowCate = tblCates.NewRow
         With rowCate

@@ -60,8 +60,14 @@ Public Class DeleteMoveTests
 
     <Fact>
     Public Sub ANoteMovesToTheCategoryPickedAndACategoryNotOntoItself()
+        ' Zeta holds a category and a note both named Deep; a second Zeta stands beside it.
         Using b As New Bench(Bench.SEED & "INSERT INTO Category VALUES (5, 4, 'Later', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 0, 0);" &
-                             "UPDATE Category SET SubCates = 1 WHERE ID = 4;")
+                             "UPDATE Category SET SubCates = 1 WHERE ID = 4;" &
+                             "INSERT INTO Category VALUES (6, 1, 'Zeta', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 1, 1);" &
+                             "INSERT INTO Category VALUES (7, 6, 'Deep', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 0, 0);" &
+                             "INSERT INTO Notes VALUES (13, 'Deep', 6, '*.txt', 0, '2004-01-01 00:00:00', '2004-01-01 00:00:00', 4, 'deep');" &
+                             "INSERT INTO Category VALUES (8, 1, 'Zeta', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 0, 0);" &
+                             "UPDATE Category SET SubCates = 4 WHERE ID = 1;")
             ' Later is not loaded in the tree until Work is expanded.
             b.SelectNode("Home", "List")
             b.Answer(PickCategory("Work", "Ideas", "Later"))
@@ -85,6 +91,26 @@ Public Class DeleteMoveTests
             b.Main.mnuMoveTo.PerformClick()
             Assert.Contains(NoteBook.Resource.DIALOG_SAVE_MOVE_TO_WRONG_NODE, said(0))
             Assert.Equal(1L, Bench.Execute("SELECT PID FROM Category WHERE ID = 2"))
+
+            b.SelectNode("Work", "Page")
+            b.Answer(PickCategory("Zeta", "Deep"))
+            b.Main.mnuMoveTo.PerformClick()
+            Assert.Equal(7L, Bench.Execute("SELECT pid FROM Notes WHERE id = 11"))
+            b.SelectNode("Home", "Plan")
+            b.Answer(Sub(f)
+                         Dim tree As TreeView = Bench.Find(Of TreeView)(f)
+                         tree.SelectedNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).Last(Function(n) n.Text = "Zeta")
+                         Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick()
+                     End Sub)
+            b.Main.mnuMoveTo.PerformClick()
+            Assert.Equal(8L, Bench.Execute("SELECT pid FROM Notes WHERE id = 10"))
+            ' A category is not moved into its own subcategory.
+            b.SelectNode("Zeta")
+            b.Answer(PickCategory("Zeta", "Deep"))
+            b.AnswerBox(DialogResult.OK, said)
+            b.Main.mnuMoveTo.PerformClick()
+            Assert.Contains(NoteBook.Resource.DIALOG_SAVE_MOVE_TO_WRONG_NODE, said(1))
+            Assert.Equal(1L, Bench.Execute("SELECT PID FROM Category WHERE ID = 6"))
         End Using
     End Sub
 End Class

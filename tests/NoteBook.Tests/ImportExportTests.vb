@@ -43,7 +43,9 @@ Public Class ImportExportTests
     <Fact>
     Public Sub ANoteIsExportedToTheFileChosenAndACategorysNotesToTheFolderChosen()
         Dim files As String = Folder()
-        Using b As New Bench()
+        Using b As New Bench(Bench.SEED & "INSERT INTO Category VALUES (5, 4, 'Later', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 0, 1);" &
+                             "UPDATE Category SET SubCates = 1 WHERE ID = 4;" &
+                             "INSERT INTO Notes VALUES (13, 'Memo', 5, '*.txt', 0, '2004-01-01 00:00:00', '2004-01-01 00:00:00', 4, 'memo');")
             b.SelectNode("Work", "Plan")
             b.AnswerFiles(Path.Combine(files, "out.txt"))
             b.Main.mnuExport.PerformClick()
@@ -60,6 +62,8 @@ Public Class ImportExportTests
             End Try
             Assert.Equal("first plan", File.ReadAllText(Path.Combine(files, "cat", "Plan.txt")))
             Assert.True(File.Exists(Path.Combine(files, "cat", "Page.htm")))
+            ' Work holds notes beside its subcategory Ideas, and Later, below Ideas, is not loaded.
+            Assert.Equal("memo", File.ReadAllText(Path.Combine(files, "cat", "Memo.txt")))
         End Using
     End Sub
 

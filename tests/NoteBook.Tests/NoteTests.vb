@@ -107,6 +107,15 @@ Public Class NoteRuleTests
             Assert.Equal(14L, ids(1))
             Assert.IsType(Of NoteBook.HtmlViewer)(b.Viewer())
         End Using
+        ' On the shipped database, with only the root category: categories and notes share the ids.
+        Using b As New Bench("")
+            b.Main.mnuNewPlain.PerformClick()
+            b.SelectNode()
+            b.AnswerInput("Ideas")
+            b.Main.mnuNewCate.PerformClick()
+            Assert.NotNull(b.Node("Ideas"))
+            Assert.Empty(b.Unexpected)
+        End Using
     End Sub
 
     <Fact>
@@ -234,14 +243,29 @@ Public Class NoteRuleTests
                 b.Main.mnuOpenNote.PerformClick()
                 b.Viewer().txtSource.AppendText("!")
             Next
+            ' Two new notes, the second one shown: each is saved from its own tab.
+            For Each text As String In {"Alpha text", "Beta text"}
+                b.Main.mnuNewPlain.PerformClick()
+                b.Viewer().txtSource.Text = text
+            Next
             Dim said As New List(Of String)
             b.AnswerBox(DialogResult.Yes, said)
             b.AnswerBox(DialogResult.No, said)
+            For Each name As String In {"Alpha", "Beta"}
+                b.AnswerBox(DialogResult.Yes, said)
+                b.Answer(Sub(f)
+                             Bench.Find(Of TextBox)(f).Text = name
+                             DeleteMoveTests.PickCategory("Home")(f)
+                         End Sub)
+            Next
             b.Main.mnuCloseAll.PerformClick()
-            Assert.Equal(2, said.Count)
+            Assert.Equal(4, said.Count)
             Assert.Equal(0, b.Main.Viewers.TabCount)
             Assert.Equal("first plan!", Bench.Execute("SELECT NoteText FROM Notes WHERE id = 10"))
             Assert.Equal("milk, tea", Bench.Execute("SELECT NoteText FROM Notes WHERE id = 12"))
+            Assert.Equal("Alpha text", Bench.Execute("SELECT NoteText FROM Notes WHERE name = 'Alpha'"))
+            Assert.Equal("Beta text", Bench.Execute("SELECT NoteText FROM Notes WHERE name = 'Beta'"))
+            Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE pid = -2"))
         End Using
     End Sub
 

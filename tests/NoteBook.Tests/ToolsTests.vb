@@ -90,6 +90,13 @@ Public Class ToolsTests
             b.Main.mnuViewTree.PerformClick()
             Assert.True(b.Main.pnlLeft.Visible)
         End Using
+        ' A tree hidden at the last exit starts hidden and unticked; one click shows it, ticked.
+        Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("Setting\General").SetValue("TreeView", False))
+            Assert.False(b.Main.mnuViewTree.Checked)
+            b.Main.mnuViewTree.PerformClick()
+            Assert.True(b.Main.pnlLeft.Visible)
+            Assert.True(b.Main.mnuViewTree.Checked)
+        End Using
     End Sub
 
     <Fact>
