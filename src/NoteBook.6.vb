@@ -144,6 +144,8 @@ Partial Public Class NoteBook
                     Exit For
                 End If
             Next
+            ' Mono's tree may select no node when the selected one is removed, unlike Windows'.
+            Tree.SelectedNode = note.Parent
             note.Remove()
             Return True
         Else
@@ -200,6 +202,8 @@ Partial Public Class NoteBook
             'delete node in tree
             DecreParent(Category)
             CType(Category.Parent, CateNode).SetTitle()
+            ' As in DelNote, for Mono.
+            Tree.SelectedNode = Category.Parent
             Category.Remove()
         Else
             tblCates.RejectChanges()

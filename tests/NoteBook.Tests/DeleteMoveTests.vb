@@ -12,6 +12,10 @@ Public Class DeleteMoveTests
             Assert.Equal("Work(1,1)", b.Node("Work").Text)
             Assert.Equal(0, b.Main.Viewers.TabCount)
             Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE id = 10"))
+            Assert.Same(b.Node("Work"), b.Main.Tree.SelectedNode)
+            b.AnswerInput("Drafts")
+            b.Main.mnuNewCate.PerformClick()
+            Assert.NotNull(b.Node("Work", "Drafts"))
         End Using
     End Sub
 
@@ -27,6 +31,7 @@ Public Class DeleteMoveTests
             Assert.Equal("Root(1,0)", b.Main.Tree.Nodes(0).Text)
             Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Category WHERE ID = 3"))
             Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE pid = 3"))
+            Assert.Same(b.Main.Tree.Nodes(0), b.Main.Tree.SelectedNode)
             ' Work holds a subcategory and notes beside it; Later, below, is not loaded yet.
             b.SelectNode("Work")
             b.AnswerBox(DialogResult.Yes)
