@@ -550,14 +550,17 @@ Partial Public Class NoteBook
             Select Case vrtMsgResult
                 Case MsgBoxResult.Yes 'save
                     If SaveNotes(curTabPage) Then
-                        Viewers.SelectedTab.Focus()
+                        ' Viewers, not the page (here and below): Mono moves the focus from a
+                        ' disposed page to the next control, Viewers when the tree is hidden, whose
+                        ' Enter then reads a tab already gone.
+                        Viewers.Focus()
                         curTabPage.Dispose()
                         Viewers.TabPages.Remove(curTabPage)
                     Else
                         MsgBox(RESOURCE.SAVE_FAILED)
                     End If
                 Case MsgBoxResult.No
-                    Viewers.SelectedTab.Focus()
+                    Viewers.Focus()
                     curTabPage.Dispose()
                     Viewers.TabPages.Remove(curTabPage)
                     ' A new note already has a saved row from NewNote. Discarding it has to delete
@@ -569,7 +572,7 @@ Partial Public Class NoteBook
                     Return False
             End Select
         Else
-            Viewers.SelectedTab.Focus()
+            Viewers.Focus()
             curTabPage.Dispose()
             Viewers.TabPages.Remove(curTabPage)
             If curTabPage.isNew Then

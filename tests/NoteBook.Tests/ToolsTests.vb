@@ -87,6 +87,10 @@ Public Class ToolsTests
             b.Main.mnuViewTree.PerformClick()
             Assert.False(b.Main.pnlLeft.Visible)
             Assert.False(b.Main.mnuViewTree.Checked)
+            b.SelectNode("Work", "Plan")
+            b.Main.mnuOpenNote.PerformClick()
+            b.Main.mnuClose.PerformClick()
+            Assert.Equal(0, b.Main.Viewers.TabCount)
             b.Main.mnuViewTree.PerformClick()
             Assert.True(b.Main.pnlLeft.Visible)
         End Using
