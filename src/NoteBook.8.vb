@@ -149,8 +149,9 @@ Partial Public Class NoteBook
 
     Private Sub SplitterMain_SplitterMoved(ByVal sender As System.Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SplitterMain.SplitterMoved
 
-        ' Sets the panel width to the splitter position measured from the panel's left edge.
-        pnlLeft.Width = e.X - pnlLeft.Left
+        ' Sets the panel width to the splitter position measured from the panel's left edge. Not
+        ' e.X: Mono gives the pointer's position there, not the splitter's as Windows does.
+        pnlLeft.Width = SplitterMain.Left - pnlLeft.Left
 
     End Sub
 

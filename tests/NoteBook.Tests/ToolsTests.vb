@@ -93,6 +93,16 @@ Public Class ToolsTests
             Assert.Equal(0, b.Main.Viewers.TabCount)
             b.Main.mnuViewTree.PerformClick()
             Assert.True(b.Main.pnlLeft.Visible)
+            ' A click 2 px inside the splitter changes nothing; a drag sets the tree's width.
+            Dim mouse = Sub(name As String, x As Integer) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main.SplitterMain, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, 5, 0)})
+            Dim width As Integer = b.Main.pnlLeft.Width
+            mouse("OnMouseDown", 2)
+            mouse("OnMouseUp", 2)
+            Assert.Equal(width, b.Main.pnlLeft.Width)
+            mouse("OnMouseDown", 2)
+            mouse("OnMouseMove", 52)
+            mouse("OnMouseUp", 52)
+            Assert.Equal(width + 50, b.Main.pnlLeft.Width)
         End Using
     End Sub
 
