@@ -60,9 +60,12 @@ Public Class frmBackup
         If ToolKits.FileTools.CheckFolder(txtPath.Text) Then
             Try
                 ' order keeps its default when no file existed, so CreateNew is used; only a
-                ' confirmed overwrite reaches Create, which truncates the existing file.
+                ' confirmed overwrite reaches the truncation of the existing file. Mono's Create
+                ' truncates before it reports a sharing violation (a backup onto the database
+                ' itself), so the file is truncated only once it is open.
                 If order = MsgBoxResult.Yes Then
-                    ObjectFS = New FileStream(txtPath.Text, FileMode.Create)
+                    ObjectFS = New FileStream(txtPath.Text, FileMode.OpenOrCreate)
+                    ObjectFS.SetLength(0)
                 Else
                     ObjectFS = New FileStream(txtPath.Text, FileMode.CreateNew)
                 End If

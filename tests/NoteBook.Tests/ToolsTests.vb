@@ -23,6 +23,26 @@ Public Class ToolsTests
             b.Main.mnuBackup.PerformClick()
             Assert.Contains(NoteBook.Resource.BACKUP_FILE_EXIST, said(1))
             Assert.Equal("old", File.ReadAllText(target))
+            Dim database As String = Path.Combine(Bench.Home, "data", "NotesData.mdb")
+            File.WriteAllText(target, New String("x"c, 100000))
+            b.Answer(Sub(f) Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick())
+            b.AnswerBox(DialogResult.Yes)
+            b.AnswerBox(DialogResult.OK)
+            b.Main.mnuBackup.PerformClick()
+            Assert.Equal(File.ReadAllBytes(database), File.ReadAllBytes(target))
+
+            ' Onto the database itself: the copy fails and the database is unchanged.
+            Dim before As Byte() = File.ReadAllBytes(database)
+            b.Answer(Sub(f)
+                         CType(f, NoteBook.frmBackup).txtPath.Text = database
+                         Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick()
+                     End Sub)
+            b.AnswerBox(DialogResult.Yes)
+            b.AnswerBox(DialogResult.OK, said)
+            b.AnswerBox(DialogResult.OK, said)
+            b.Main.mnuBackup.PerformClick()
+            Assert.Contains(NoteBook.Resource.BACKUP_ERROR, said(3))
+            Assert.Equal(before, File.ReadAllBytes(database))
         End Using
     End Sub
 
