@@ -23,6 +23,26 @@ Public Class ToolsTests
             b.Main.mnuBackup.PerformClick()
             Assert.Contains(NoteBook.Resource.BACKUP_FILE_EXIST, said(1))
             Assert.Equal("old", File.ReadAllText(target))
+            Dim database As String = Path.Combine(Bench.Home, "data", "NotesData.mdb")
+            File.WriteAllText(target, New String("x"c, 100000))
+            b.Answer(Sub(f) Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick())
+            b.AnswerBox(DialogResult.Yes)
+            b.AnswerBox(DialogResult.OK)
+            b.Main.mnuBackup.PerformClick()
+            Assert.Equal(File.ReadAllBytes(database), File.ReadAllBytes(target))
+
+            ' Onto the database itself: the copy fails and the database is unchanged.
+            Dim before As Byte() = File.ReadAllBytes(database)
+            b.Answer(Sub(f)
+                         CType(f, NoteBook.frmBackup).txtPath.Text = database
+                         Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick()
+                     End Sub)
+            b.AnswerBox(DialogResult.Yes)
+            b.AnswerBox(DialogResult.OK, said)
+            b.AnswerBox(DialogResult.OK, said)
+            b.Main.mnuBackup.PerformClick()
+            Assert.Contains(NoteBook.Resource.BACKUP_ERROR, said(3))
+            Assert.Equal(before, File.ReadAllBytes(database))
         End Using
     End Sub
 
@@ -87,8 +107,22 @@ Public Class ToolsTests
             b.Main.mnuViewTree.PerformClick()
             Assert.False(b.Main.pnlLeft.Visible)
             Assert.False(b.Main.mnuViewTree.Checked)
+            b.SelectNode("Work", "Plan")
+            b.Main.mnuOpenNote.PerformClick()
+            b.Main.mnuClose.PerformClick()
+            Assert.Equal(0, b.Main.Viewers.TabCount)
             b.Main.mnuViewTree.PerformClick()
             Assert.True(b.Main.pnlLeft.Visible)
+            ' A click 2 px inside the splitter changes nothing; a drag sets the tree's width.
+            Dim mouse = Sub(name As String, x As Integer) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main.SplitterMain, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, 5, 0)})
+            Dim width As Integer = b.Main.pnlLeft.Width
+            mouse("OnMouseDown", 2)
+            mouse("OnMouseUp", 2)
+            Assert.Equal(width, b.Main.pnlLeft.Width)
+            mouse("OnMouseDown", 2)
+            mouse("OnMouseMove", 52)
+            mouse("OnMouseUp", 52)
+            Assert.Equal(width + 50, b.Main.pnlLeft.Width)
         End Using
         ' A tree hidden at the last exit starts hidden and unticked; one click shows it, ticked.
         Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("Setting\General").SetValue("TreeView", False))
