@@ -442,8 +442,10 @@ Partial Public Class NoteBook
             Case Global.NoteBook.DlgSaveNote.ActionType.MoveNote
                 ' The chosen category may not be loaded in the tree yet: load the path to it. It is
                 ' then found by its id, as a note or category of the same name may stand on the path.
-                If cate Is Nothing Then rootNode.GetSubNodeViaPath(DlgSaveNote.Tree.SelectedNode.FullPath)
-                cate = FindCateInTree(e.pid, rootNode)
+                If cate Is Nothing Then
+                    rootNode.GetSubNodeViaPath(DlgSaveNote.Tree.SelectedNode.FullPath)
+                    cate = FindCateInTree(e.pid, rootNode)
+                End If
                 ' Moving a node into the category with the same id, or into its own subcategory,
                 ' is refused.
                 If node.nid <> cate.nid And Not IsMySon(node, cate) Then
