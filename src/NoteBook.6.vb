@@ -72,6 +72,8 @@ Partial Public Class NoteBook
                 DestCate.Nodes.Add(node)
                 DestCate.SortByAlpha()
                 node.nPid = DestCate.nid
+                ' Mono's tree selects no node once the selected one is removed, unlike Windows'.
+                Tree.SelectedNode = node
                 Exit For
             End If
         Next
@@ -147,6 +149,7 @@ Partial Public Class NoteBook
             ' Mono's tree may select no node when the selected one is removed, unlike Windows'.
             Tree.SelectedNode = note.Parent
             note.Remove()
+            InitFavList()
             Return True
         Else
             tblNotes.RejectChanges()
@@ -440,11 +443,20 @@ Partial Public Class NoteBook
                 End If
             Case Global.NoteBook.DlgSaveNote.ActionType.CopyNote
             Case Global.NoteBook.DlgSaveNote.ActionType.MoveNote
-                ' The chosen category may not be loaded in the tree yet: load the path to it. It is
-                ' then found by its id, as a note or category of the same name may stand on the path.
+                ' The chosen category may not be loaded in the tree yet: each category on the path
+                ' to it is expanded from the root down, found by the ids of the dialog's tree, as a
+                ' note or category of the same name may stand on the path.
                 If cate Is Nothing Then
-                    rootNode.GetSubNodeViaPath(DlgSaveNote.Tree.SelectedNode.FullPath)
-                    cate = FindCateInTree(e.pid, rootNode)
+                    Dim ids As New Stack
+                    Dim picked As MyNode = DlgSaveNote.Tree.SelectedNode
+                    Do Until picked Is Nothing
+                        ids.Push(picked.nid)
+                        picked = picked.Parent
+                    Loop
+                    For Each id As Long In ids
+                        cate = FindCateInTree(id, rootNode)
+                        cate.Expand()
+                    Next
                 End If
                 ' Moving a node into the category with the same id, or into its own subcategory,
                 ' is refused.
@@ -542,6 +554,7 @@ Partial Public Class NoteBook
         If UpdateTable(Nothing, tblNotes) <> 2 Then
             tblNotes.RejectChanges()
         End If
+        InitFavList()
     End Sub
 
     Private Function CloseNote(ByVal curTabPage As NoteTabPage) As Boolean
@@ -586,6 +599,8 @@ Partial Public Class NoteBook
                 RemoveNewNote(CType(curTabPage.viewer.pnlID.Text(), Long))
             End If
         End If
+        ' Mono's tab control may leave the page now selected hidden after a removal.
+        If Not Viewers.SelectedTab Is Nothing Then Viewers.SelectedTab.Show()
         Return True
     End Function
     Private Function CloseNotes() As Boolean

@@ -128,6 +128,12 @@ Partial Public Class NoteBook
     End Sub
 
     Private Sub SplitterMain_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplitterMain.DoubleClick
+        ' Mono raises DoubleClick before the splitter's last mouse-up, which would size a panel just
+        ' shown to a drag never begun: the toggle waits until that mouse-up is handled.
+        If sender Is SplitterMain Then
+            BeginInvoke(New EventHandler(AddressOf SplitterMain_DoubleClick), Me, e)
+            Exit Sub
+        End If
 
         pnlLeft.Visible = Not pnlLeft.Visible
         ' Mono's splitter keeps the panel it found at its last layout; laid out again, it finds none

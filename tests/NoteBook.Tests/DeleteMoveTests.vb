@@ -118,4 +118,30 @@ Public Class DeleteMoveTests
             Assert.Equal(1L, Bench.Execute("SELECT PID FROM Category WHERE ID = 6"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AMoveReachesAnUnloadedCategoryPastASameNamedNoteAndSelectsTheMovedNode()
+        ' Zeta holds a category and a note both named Deep; Deep/Inner/Core is not loaded yet.
+        Using b As New Bench(Bench.SEED & "INSERT INTO Category VALUES (6, 1, 'Zeta', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 1, 1);" &
+                             "INSERT INTO Category VALUES (7, 6, 'Deep', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 1, 0);" &
+                             "INSERT INTO Notes VALUES (13, 'Deep', 6, '*.txt', 0, '2004-01-01 00:00:00', '2004-01-01 00:00:00', 4, 'deep');" &
+                             "INSERT INTO Category VALUES (9, 7, 'Inner', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 1, 0);" &
+                             "INSERT INTO Category VALUES (14, 9, 'Core', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 0, 0);" &
+                             "UPDATE Category SET SubCates = 3 WHERE ID = 1;")
+            b.SelectNode("Home", "List")
+            b.Answer(PickCategory("Zeta", "Deep", "Inner", "Core"))
+            b.Main.mnuMoveTo.PerformClick()
+            Assert.Equal(14L, Bench.Execute("SELECT pid FROM Notes WHERE id = 12"))
+            Assert.Same(b.Node("Zeta", "Deep", "Inner", "Core", "List"), b.Main.Tree.SelectedNode)
+            ' Zeta, the last child of the root, is selected in its new place, where a category is
+            ' then added at once.
+            b.SelectNode("Zeta")
+            b.Answer(PickCategory("Home"))
+            b.Main.mnuMoveTo.PerformClick()
+            Assert.Same(b.Node("Home", "Zeta"), b.Main.Tree.SelectedNode)
+            b.AnswerInput("Drafts")
+            b.Main.mnuNewCate.PerformClick()
+            Assert.NotNull(b.Node("Home", "Zeta", "Drafts"))
+        End Using
+    End Sub
 End Class

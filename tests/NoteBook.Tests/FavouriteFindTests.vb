@@ -24,6 +24,17 @@ Public Class FavouriteFindTests
             b.Main.mnuFavRemove.PerformClick()
             Assert.Equal(New String() {"Plan"}, Items(b.Main.lstFav))
             Assert.Equal(False, Bench.Execute("SELECT isFav FROM Notes WHERE id = 12"))
+
+            ' A deleted note, and a new note closed unsaved, leave the list.
+            b.SelectNode("Work", "Plan")
+            b.AnswerBox(DialogResult.Yes)
+            b.Main.mnuDelete.PerformClick()
+            Assert.Empty(Items(b.Main.lstFav))
+            b.Main.mnuNewPlain.PerformClick()
+            b.Main.mnuViewer.MenuItems.Cast(Of MenuItem).First(Function(m) m.Text = NoteBook.Resource.MENU_NOTE_ADD_TO_FAVOURATE).PerformClick()
+            Assert.Single(Items(b.Main.lstFav))
+            b.Main.mnuClose.PerformClick()
+            Assert.Empty(Items(b.Main.lstFav))
         End Using
     End Sub
 

@@ -119,7 +119,7 @@ Public Class NoteRuleTests
     End Sub
 
     <Fact>
-    Public Sub ANoteOpensByDoubleClickOrEnterAndOnlyOnce()
+    Public Sub ANoteOpensByDoubleClickOrEnterAndOnlyOnceAndAfterACloseTheSelectedTabIsShown()
         Using b As New Bench()
             Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
             b.SelectNode("Home", "List")
@@ -130,6 +130,11 @@ Public Class NoteRuleTests
             b.Main.GetType().GetMethod("Tree_DoubleClick", flags).Invoke(b.Main, New Object() {b.Main.Tree, EventArgs.Empty})
             Assert.Equal(2, b.Main.Viewers.TabCount)
             Assert.Equal("12", b.Viewer().pnlID.Text)
+            b.SelectNode("Work", "Page")
+            b.Main.mnuOpenNote.PerformClick()
+            b.Main.Viewers.SelectedIndex = 1
+            b.Main.mnuClose.PerformClick()
+            Assert.True(b.Main.Viewers.SelectedTab.Visible)
         End Using
     End Sub
 

@@ -125,12 +125,28 @@ Public Class ToolsTests
             Assert.Equal(width + 50, b.Main.pnlLeft.Width)
         End Using
         ' A tree hidden at the last exit starts hidden and unticked; one click shows it, ticked.
-        Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("Setting\General").SetValue("TreeView", False))
-            Assert.False(b.Main.mnuViewTree.Checked)
-            b.Main.mnuViewTree.PerformClick()
-            Assert.True(b.Main.pnlLeft.Visible)
-            Assert.True(b.Main.mnuViewTree.Checked)
-        End Using
+        ' So does a double-click on the splitter, at its width: Mono raises DoubleClick between the
+        ' second press, which holds the capture, and its release.
+        For Each viaSplitter As Boolean In {False, True}
+            Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("Setting\General").SetValue("TreeView", False))
+                Assert.False(b.Main.mnuViewTree.Checked)
+                Dim width As Integer = b.Main.pnlLeft.Width
+                If viaSplitter Then
+                    For Each name As String In {"OnMouseDown", "OnMouseUp", "OnMouseDown", "OnDoubleClick", "OnMouseUp"}
+                        If name = "OnDoubleClick" Then b.Main.SplitterMain.Capture = True
+                        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main.SplitterMain, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 2, 5, 0)})
+                    Next
+                    ' Before the pump: X reports the panel's earlier size late, but not in use.
+                    Assert.Equal(width, b.Main.pnlLeft.Width)
+                    Bench.Pump()
+                Else
+                    b.Main.mnuViewTree.PerformClick()
+                End If
+                Assert.True(b.Main.pnlLeft.Visible)
+                Assert.True(b.Main.mnuViewTree.Checked)
+                Assert.Equal(width, b.Main.pnlLeft.Width)
+            End Using
+        Next
     End Sub
 
     <Fact>
