@@ -143,6 +143,8 @@ Partial Public Class NoteBook
                 ' along with the row.
                 If CDbl(pageNote.viewer.pnlID.Text.Trim) = note.nid Then
                     Viewers.TabPages.Remove(pageNote)
+                    ' As in CloseNote, the page now selected may be left hidden under Mono.
+                    If Not Viewers.SelectedTab Is Nothing Then Viewers.SelectedTab.Show()
                     Exit For
                 End If
             Next

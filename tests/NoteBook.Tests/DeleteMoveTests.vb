@@ -3,14 +3,19 @@ Public Class DeleteMoveTests
     <Fact>
     Public Sub ADeletedNoteLeavesTheTreeTheTableAndItsOpenTab()
         Using b As New Bench()
-            b.SelectNode("Work", "Plan")
-            b.Main.mnuOpenNote.PerformClick()
+            ' The note's tab is the middle one of three, and selected.
+            For Each path As String() In {New String() {"Home", "List"}, New String() {"Work", "Plan"}, New String() {"Work", "Page"}}
+                b.SelectNode(path)
+                b.Main.mnuOpenNote.PerformClick()
+            Next
+            b.Main.Viewers.SelectedIndex = 1
             b.SelectNode("Work", "Plan")
             b.AnswerBox(DialogResult.Yes)
             b.Main.mnuDelete.PerformClick()
             Assert.Null(b.Node("Work", "Plan"))
             Assert.Equal("Work(1,1)", b.Node("Work").Text)
-            Assert.Equal(0, b.Main.Viewers.TabCount)
+            Assert.Equal(2, b.Main.Viewers.TabCount)
+            Assert.True(b.Main.Viewers.SelectedTab.Visible)
             Assert.Equal(0L, Bench.Execute("SELECT COUNT(*) FROM Notes WHERE id = 10"))
             Assert.Same(b.Node("Work"), b.Main.Tree.SelectedNode)
             b.AnswerInput("Drafts")
