@@ -136,7 +136,8 @@ Public Class ToolsTests
                         If name = "OnDoubleClick" Then b.Main.SplitterMain.Capture = True
                         GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main.SplitterMain, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 2, 5, 0)})
                     Next
-                    ' Before the pump: X reports the panel's earlier size late, but not in use.
+                    ' Read before the pump: here X reports the panel's earlier size late, which in
+                    ' use it does not.
                     Assert.Equal(width, b.Main.pnlLeft.Width)
                     Bench.Pump()
                 Else
