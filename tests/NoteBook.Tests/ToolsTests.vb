@@ -97,6 +97,8 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub TheAboutBoxAndTheTreeViewToggle()
+        ' Hands a mouse event, with the left button, x px into the splitter.
+        Dim mouse = Sub(splitter As Splitter, name As String, x As Integer) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(splitter, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, 5, 0)})
         Using b As New Bench()
             Dim said As New List(Of String)
             b.AnswerBox(DialogResult.Cancel, said)
@@ -114,14 +116,13 @@ Public Class ToolsTests
             b.Main.mnuViewTree.PerformClick()
             Assert.True(b.Main.pnlLeft.Visible)
             ' A click 2 px inside the splitter changes nothing; a drag sets the tree's width.
-            Dim mouse = Sub(name As String, x As Integer) GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main.SplitterMain, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, 5, 0)})
             Dim width As Integer = b.Main.pnlLeft.Width
-            mouse("OnMouseDown", 2)
-            mouse("OnMouseUp", 2)
+            mouse(b.Main.SplitterMain, "OnMouseDown", 2)
+            mouse(b.Main.SplitterMain, "OnMouseUp", 2)
             Assert.Equal(width, b.Main.pnlLeft.Width)
-            mouse("OnMouseDown", 2)
-            mouse("OnMouseMove", 52)
-            mouse("OnMouseUp", 52)
+            mouse(b.Main.SplitterMain, "OnMouseDown", 2)
+            mouse(b.Main.SplitterMain, "OnMouseMove", 52)
+            mouse(b.Main.SplitterMain, "OnMouseUp", 52)
             Assert.Equal(width + 50, b.Main.pnlLeft.Width)
         End Using
         ' A tree hidden at the last exit starts hidden and unticked; one click shows it, ticked.
@@ -134,7 +135,7 @@ Public Class ToolsTests
                 If viaSplitter Then
                     For Each name As String In {"OnMouseDown", "OnMouseUp", "OnMouseDown", "OnDoubleClick", "OnMouseUp"}
                         If name = "OnDoubleClick" Then b.Main.SplitterMain.Capture = True
-                        GetType(Control).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(b.Main.SplitterMain, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 2, 5, 0)})
+                        mouse(b.Main.SplitterMain, name, 2)
                     Next
                     ' Read before the pump: here X reports the panel's earlier size late, which in
                     ' use it does not.
