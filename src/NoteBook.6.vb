@@ -445,21 +445,20 @@ Partial Public Class NoteBook
                 End If
             Case Global.NoteBook.DlgSaveNote.ActionType.CopyNote
             Case Global.NoteBook.DlgSaveNote.ActionType.MoveNote
-                ' The chosen category may not be loaded in the tree yet: each category on the path
-                ' to it is expanded from the root down, found by the ids of the dialog's tree, as a
-                ' note or category of the same name may stand on the path.
-                If cate Is Nothing Then
-                    Dim ids As New Stack
-                    Dim picked As MyNode = DlgSaveNote.Tree.SelectedNode
-                    Do Until picked Is Nothing
-                        ids.Push(picked.nid)
-                        picked = picked.Parent
-                    Loop
-                    For Each id As Long In ids
-                        cate = FindCateInTree(id, rootNode)
-                        cate.Expand()
-                    Next
-                End If
+                ' The chosen category may not be loaded or visited in the tree yet: each category on
+                ' the path to it is expanded from the root down, found by the ids of the dialog's
+                ' tree, as a note or category of the same name may stand on the path. So its rows
+                ' are loaded before the moved node is added, and not read in again after.
+                Dim ids As New Stack
+                Dim picked As MyNode = DlgSaveNote.Tree.SelectedNode
+                Do Until picked Is Nothing
+                    ids.Push(picked.nid)
+                    picked = picked.Parent
+                Loop
+                For Each id As Long In ids
+                    cate = FindCateInTree(id, rootNode)
+                    cate.Expand()
+                Next
                 ' Moving a node into the category with the same id, or into its own subcategory,
                 ' is refused.
                 If node.nid <> cate.nid And Not IsMySon(node, cate) Then
@@ -580,6 +579,7 @@ Partial Public Class NoteBook
                         Viewers.TabPages.Remove(curTabPage)
                     Else
                         MsgBox(RESOURCE.SAVE_FAILED)
+                        Return False
                     End If
                 Case MsgBoxResult.No
                     Viewers.Focus()

@@ -47,7 +47,7 @@ Public Class NoteData
             If nr.IsDBNull(1) Then
                 nText = ""
             Else
-                nText = SqlTextFilter(nr("notetext"), Direction.StreamGet)
+                nText = nr("notetext")
             End If
 
             If nConnData.State = ConnectionState.Open Then

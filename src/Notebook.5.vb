@@ -196,6 +196,7 @@ Partial Public Class NoteBook
 
             End With
             pnlLeft.Visible = regGeneral.GetValue("TreeView", True)
+            SplitterMain.PerformLayout()
             mnuViewTree.Checked = regGeneral.GetValue("TreeView", True)
         End If
     End Sub

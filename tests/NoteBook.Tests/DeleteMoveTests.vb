@@ -106,6 +106,8 @@ Public Class DeleteMoveTests
             b.Answer(PickCategory("Zeta", "Deep"))
             b.Main.mnuMoveTo.PerformClick()
             Assert.Equal(7L, Bench.Execute("SELECT pid FROM Notes WHERE id = 11"))
+            ' Deep was loaded but not visited: the note is there once after Zeta expands.
+            Assert.Equal(1, b.Node("Zeta", "Deep").Nodes.Count)
             b.SelectNode("Home", "Plan")
             b.Answer(Sub(f)
                          Dim tree As TreeView = Bench.Find(Of TreeView)(f)

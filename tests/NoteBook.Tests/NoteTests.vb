@@ -44,10 +44,11 @@ Public Class NoteTests
 
     <Fact>
     Public Sub AnOpenedNoteIsRenamedAndSaved()
-        Using b As New Bench()
+        ' Two single quotes in a note are read back as they were stored.
+        Using b As New Bench(Bench.SEED & "UPDATE Notes SET NoteText = 'first plan, said ''''hi''''' WHERE id = 10;")
             b.SelectNode("Work", "Plan")
             b.Main.mnuOpenNote.PerformClick()
-            Assert.Equal("first plan", b.Viewer().txtSource.Text)
+            Assert.Equal("first plan, said ''hi''", b.Viewer().txtSource.Text)
             Assert.False(b.Viewer().isChanged)
             b.AnswerInput("Plan B")
             b.Main.mnuRenameNote.PerformClick()
@@ -55,7 +56,7 @@ Public Class NoteTests
             b.Main.mnuSaveAll.PerformClick()
             Assert.False(b.Viewer().isChanged)
             Assert.Equal("Plan B", b.Node("Work", "Plan B").Text)
-            Assert.Equal("first plan and more", Bench.Execute("SELECT NoteText FROM Notes WHERE id = 10"))
+            Assert.Equal("first plan, said ''hi'' and more", Bench.Execute("SELECT NoteText FROM Notes WHERE id = 10"))
             Assert.Equal("Plan B", Bench.Execute("SELECT name FROM Notes WHERE id = 10"))
         End Using
     End Sub
@@ -173,8 +174,11 @@ Public Class NoteRuleTests
             b.AnswerBox(DialogResult.Yes)
             b.Answer(Sub(f) Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_CANCEL).PerformClick())
             b.AnswerBox(DialogResult.OK, said)
-            b.Main.mnuCloseAll.PerformClick()
+            ' Exit stops at the failed save, and the program stays open.
+            b.Main.mnuExit.PerformClick()
+            Bench.Pump()
             Assert.Contains(NoteBook.Resource.SAVE_FAILED, said(0))
+            Assert.False(b.Main.IsDisposed)
             Assert.Same(page, b.Main.Viewers.SelectedTab)
             Assert.Equal("Third note body", b.Viewer().txtSource.Text)
             Assert.True(page.isNew)

@@ -127,9 +127,13 @@ Public Class ToolsTests
         End Using
         ' A tree hidden at the last exit starts hidden and unticked; one click shows it, ticked.
         ' So does a double-click on the splitter, at its width: Mono raises DoubleClick between the
-        ' second press, which holds the capture, and its release.
+        ' second press, which holds the capture, and its release. The splitter is tried in English,
+        ' whose texts lay the form out again after the tree is hidden.
         For Each viaSplitter As Boolean In {False, True}
-            Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("Setting\General").SetValue("TreeView", False))
+            Using b As New Bench(prepare:=Sub(key)
+                                              key.CreateSubKey("Setting\General").SetValue("TreeView", False)
+                                              If viaSplitter Then key.CreateSubKey("Setting\General").SetValue("Language", "English,[en]")
+                                          End Sub)
                 Assert.False(b.Main.mnuViewTree.Checked)
                 Dim width As Integer = b.Main.pnlLeft.Width
                 If viaSplitter Then
