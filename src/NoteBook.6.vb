@@ -417,7 +417,6 @@ Partial Public Class NoteBook
         If e.pid = -2 Then Exit Sub
         sCurName = e.noteName
         sCurID = CStr(e.pid)
-        cate = FindCateInTree(CLng(sCurID), rootNode)
 
         Select Case e.action
             Case Global.NoteBook.DlgSaveNote.ActionType.NewNote
