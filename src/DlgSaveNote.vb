@@ -71,9 +71,10 @@ Public Class DlgSaveNote
         InitDialog()
     End Sub
 
-    Private Sub SaveNewNote_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated, MyBase.VisibleChanged
-        ' Rebuilt from the table on each activation, picking up rows changed while hidden. Set
-        ' treePath before showing. Not on hiding, which keeps the category picked for SaveNote.
+    Private Sub SaveNewNote_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' Rebuilt from the table on each show, picking up rows changed while hidden. Set treePath
+        ' before showing. Not on hiding, which keeps the category picked for SaveNote, nor on a
+        ' return from another window, which keeps the category the user picked.
         If Not Visible Then Exit Sub
         nRootNode.Nodes.Clear()
         InitTree(nRootNode, nTblCates)

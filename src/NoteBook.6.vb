@@ -184,6 +184,8 @@ Partial Public Class NoteBook
 
                 If Not DelNote(nd) Then
                     dlgDelNote.Close()
+                    ' The category stays while a note in it does.
+                    Exit Function
                 End If
             Next
             dlgDelNote.Close()
@@ -191,8 +193,8 @@ Partial Public Class NoteBook
             For Each nd In childNodes
                 If nd.isCate Then
                     DelCate(nd)
-                Else
-                    DelNote(nd)
+                ElseIf Not DelNote(nd) Then
+                    Exit Function
                 End If
             Next
         End If
@@ -458,9 +460,9 @@ Partial Public Class NoteBook
                     cate = FindCateInTree(id, rootNode)
                     cate.Expand()
                 Next
-                ' Moving a node into the category with the same id, or into its own subcategory,
-                ' is refused.
-                If node.nid <> cate.nid And Not IsMySon(node, cate) Then
+                ' Moving a category into itself, or into its own subcategory, is refused. A note
+                ' and a category may have the same id, so the nodes are compared, not their ids.
+                If node IsNot cate And Not IsMySon(node, cate) Then
                     MoveNode(node, cate)
                 Else
                     MsgBox(RESOURCE.DIALOG_SAVE_MOVE_TO_WRONG_NODE, , RESOURCE.SOFTWARE_NAME)

@@ -220,10 +220,12 @@ Partial Public Class NoteBook
         nid = lstFav.GetCurrentItemValue()
         lstFav.Remove(lstFav.SelectedIndex)
         rowNote = FindNoteRow(tblNotes, nid)
-        ' The list entry is removed before the save, and a failed save does not put it back.
+        ' The list entry is removed before the save; a failed save rebuilds the list from the
+        ' rolled-back table.
         rowNote("isfav") = False
         If UpdateTable(Nothing, tblNotes) <> 2 Then
             tblNotes.RejectChanges()
+            InitFavList()
         End If
     End Sub
     '查找面板事件定义
@@ -379,6 +381,8 @@ Partial Public Class NoteBook
             Dim riProbableWidth As Integer
             riStartPosition = filePath.LastIndexOfAny("\/".ToCharArray) + 1
             riEndPisition = filePath.LastIndexOf(".")
+            ' With no dot in the file's own name, the whole name is taken and the type is "*".
+            If riEndPisition < riStartPosition Then riEndPisition = filePath.Length
             riWidth = filePath.Length - riStartPosition
             riProbableWidth = filePath.Length - riEndPisition
             ' Worked example for "C:\docs\a.txt": start 8, dot 9, riWidth 5, riProbableWidth 4, so
@@ -424,6 +428,7 @@ Partial Public Class NoteBook
             Dim tooLongName As New DlgInputBox(IMPORT_ERROR_TITLE_TOO_LONG, fileProperty(0))
             tooLongName.ShowDialog()
             If tooLongName.InputResult.isOk = False Then
+                importStream.Close()
                 Return Nothing
             Else
                 fileProperty(0) = tooLongName.InputResult.InputString

@@ -154,7 +154,8 @@ Partial Public Class NoteBook
     End Sub
 
     Private Sub Tree_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Tree.KeyUp
-
+        ' Both keys act on the selected node, so with none selected they do nothing.
+        If Tree.SelectedNode Is Nothing Then Exit Sub
         Select Case e.KeyValue
             Case Keys.Enter
                 ' Enter opens only notes and does nothing on a category.

@@ -39,8 +39,8 @@ Public Class NoteData
         nCommand.CommandText = statement
 
         nr = nCommand.ExecuteReader
-        ' Only the first row is read; the connection is closed before that row's text is
-        ' returned.
+        ' Only the first row is read; the reader and the connection are closed before that row's
+        ' text is returned, or after the reading when no row is found.
         While nr.Read()
             Dim nText As String
             ' A NULL NoteText comes back as an empty string.
@@ -50,6 +50,7 @@ Public Class NoteData
                 nText = nr("notetext")
             End If
 
+            nr.Close()
             If nConnData.State = ConnectionState.Open Then
                 nConnData.Close()
             End If
@@ -57,6 +58,8 @@ Public Class NoteData
             nr = Nothing
             Return nText
         End While
+        nr.Close()
+        nConnData.Close()
     End Function
     Public Function SetNoteText(ByVal id As Long, ByVal noteText As String) As Long
         If Me.nConnData.State = ConnectionState.Closed Then Me.nConnData.Open()

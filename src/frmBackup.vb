@@ -40,7 +40,7 @@ Public Class frmBackup
         Dim m_bufLength As Int64 = 65536
         Dim byBuffer(m_bufLength - 1) As Byte
         Dim srcFile As String = Application.StartupPath & "/data/NotesData.mdb"
-        Dim SourceFS As FileStream = New FileStream(srcFile, FileMode.Open)
+        Dim SourceFS As FileStream = New FileStream(srcFile, FileMode.Open, FileAccess.Read)
         Dim NumBytesToRead As Int64
         Dim order As MsgBoxResult
         Dim ObjectFS As FileStream

@@ -142,6 +142,11 @@ Namespace Global.System.Data.OleDb
             Return current < rows.Count
         End Function
 
+        ''' <summary>The rows held are let go; the SQLite reader was closed already.</summary>
+        Public Sub Close()
+            rows.Clear()
+        End Sub
+
         Public Function IsDBNull(ordinal As Integer) As Boolean
             Return Convert.IsDBNull(rows(current)(ordinal))
         End Function

@@ -77,7 +77,8 @@ Public Class DeleteMoveTests
                              "INSERT INTO Category VALUES (7, 6, 'Deep', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 0, 0);" &
                              "INSERT INTO Notes VALUES (13, 'Deep', 6, '*.txt', 0, '2004-01-01 00:00:00', '2004-01-01 00:00:00', 4, 'deep');" &
                              "INSERT INTO Category VALUES (8, 1, 'Zeta', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 0, 0);" &
-                             "UPDATE Category SET SubCates = 4 WHERE ID = 1;")
+                             "INSERT INTO Category VALUES (12, 1, 'Shelf', '2004-01-01 00:00:00', '2004-01-01 00:00:00', 0, 0);" &
+                             "UPDATE Category SET SubCates = 5 WHERE ID = 1;")
             ' Later is not loaded in the tree until Work is expanded.
             b.SelectNode("Home", "List")
             b.Answer(PickCategory("Work", "Ideas", "Later"))
@@ -123,6 +124,11 @@ Public Class DeleteMoveTests
             b.Main.mnuMoveTo.PerformClick()
             Assert.Contains(NoteBook.Resource.DIALOG_SAVE_MOVE_TO_WRONG_NODE, said(1))
             Assert.Equal(1L, Bench.Execute("SELECT PID FROM Category WHERE ID = 6"))
+            ' A note moves into a category of the same id.
+            b.SelectNode("Work", "Ideas", "Later", "List")
+            b.Answer(PickCategory("Shelf"))
+            b.Main.mnuMoveTo.PerformClick()
+            Assert.Equal(12L, Bench.Execute("SELECT pid FROM Notes WHERE id = 12"))
         End Using
     End Sub
 

@@ -14,6 +14,9 @@ Public Class ImportExportTests
         Dim files As String = Folder()
         File.WriteAllText(Path.Combine(files, "todo.txt"), "buy milk")
         File.WriteAllText(Path.Combine(files, "page.htm"), "<p>hi</p><script>alert(1)</script>")
+        ' A name with no extension, in a folder with a dot.
+        Directory.CreateDirectory(Path.Combine(files, "old.notes"))
+        File.WriteAllText(Path.Combine(files, "old.notes", "readme"), "read me")
         Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("Setting\Filters").SetValue("FilterWhenImport", True))
             b.SelectNode("Home")
             b.Main.OpenFileDialog.InitialDirectory = files
@@ -23,6 +26,9 @@ Public Class ImportExportTests
             Assert.Equal("*.txt", CType(b.Node("Home", "todo"), ControlsLib.NoteNode).nType)
             Assert.Equal("buy milk", Bench.Execute("SELECT NoteText FROM Notes WHERE name = 'todo' AND pid = 3"))
             Assert.Equal("<p>hi</p>", Bench.Execute("SELECT NoteText FROM Notes WHERE name = 'page' AND type = '*.htm'"))
+            b.AnswerFiles(Path.Combine(files, "old.notes", "readme"))
+            b.Main.mnuImport.PerformClick()
+            Assert.Equal("*", Bench.Execute("SELECT type FROM Notes WHERE name = 'readme' AND NoteText = 'read me'"))
         End Using
     End Sub
 

@@ -58,6 +58,9 @@ Public Class NoteTests
             Assert.Equal("Plan B", b.Node("Work", "Plan B").Text)
             Assert.Equal("first plan, said ''hi'' and more", Bench.Execute("SELECT NoteText FROM Notes WHERE id = 10"))
             Assert.Equal("Plan B", Bench.Execute("SELECT name FROM Notes WHERE id = 10"))
+            ' Asked for an id with no row, the text is Nothing and the connection is closed.
+            Assert.Null(New NoteBook.NoteData(b.Main.connData).GetNoteText(99))
+            Assert.Equal(ConnectionState.Closed, b.Main.connData.State)
         End Using
     End Sub
 
@@ -136,6 +139,10 @@ Public Class NoteRuleTests
             b.Main.Viewers.SelectedIndex = 1
             b.Main.mnuClose.PerformClick()
             Assert.True(b.Main.Viewers.SelectedTab.Visible)
+            ' With no node selected, Enter does nothing.
+            b.Main.Tree.SelectedNode = Nothing
+            b.Main.GetType().GetMethod("Tree_KeyUp", flags).Invoke(b.Main, New Object() {b.Main.Tree, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(2, b.Main.Viewers.TabCount)
         End Using
     End Sub
 

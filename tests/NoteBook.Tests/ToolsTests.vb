@@ -43,6 +43,22 @@ Public Class ToolsTests
             b.Main.mnuBackup.PerformClick()
             Assert.Contains(NoteBook.Resource.BACKUP_ERROR, said(3))
             Assert.Equal(before, File.ReadAllBytes(database))
+
+            ' The database, open for reading elsewhere, is only read by the backup.
+            Using held As New FileStream(database, FileMode.Open, FileAccess.Read, FileShare.Read)
+                b.Answer(Sub(f)
+                             Try
+                                 Bench.Find(Of Button)(f, NoteBook.Resource.COMMON_BUTTON_OK).PerformClick()
+                             Finally
+                                 f.Close()
+                             End Try
+                         End Sub)
+                b.AnswerBox(DialogResult.Yes)
+                b.AnswerBox(DialogResult.OK, said)
+                b.Main.mnuBackup.PerformClick()
+            End Using
+            Assert.Contains(NoteBook.Resource.BACKUP_OK, said(4))
+            Assert.Equal(before, File.ReadAllBytes(target))
         End Using
     End Sub
 
