@@ -75,11 +75,12 @@ Public Class ImportExportTests
 
     <Fact>
     Public Sub FilterNoteRemovesScriptsFromTheOpenNote()
-        Using b As New Bench()
+        ' The user's own pattern, as Settings stores it, is applied too.
+        Using b As New Bench(prepare:=Sub(key) key.CreateSubKey("Setting\Filters\OtherFilters").SetValue("Filter0", "</?b>"))
             b.SelectNode("Work", "Page")
             b.Main.mnuOpenNote.PerformClick()
             b.Main.mnuViewer.MenuItems.Cast(Of MenuItem).First(Function(m) m.Text = NoteBook.Resource.MENU_NOTE_FILTER).PerformClick()
-            Assert.Equal("<b>hi</b>", b.Viewer().txtSource.Text)
+            Assert.Equal("hi", b.Viewer().txtSource.Text)
             Assert.True(b.Viewer().isChanged)
         End Using
     End Sub

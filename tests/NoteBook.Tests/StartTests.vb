@@ -7,6 +7,9 @@ Public Class StartTests
             Assert.Equal("Root(2,0)", root.Text)
             Assert.True(root.IsExpanded)
             Assert.Equal(New String() {"Home(0,1)", "Work(1,2)"}, root.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+            ' With no colours stored, categories and notes are drawn in black and blue.
+            Assert.Equal(Color.Black.ToArgb, root.Nodes(0).ForeColor.ToArgb)
+            Assert.Equal(Color.Blue.ToArgb, b.Node("Home", "List").ForeColor.ToArgb)
             Assert.Equal("收藏夹", b.Main.tbpFav.Text)
             Assert.Empty(b.Unexpected)
         End Using
