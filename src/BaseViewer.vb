@@ -98,10 +98,10 @@ Public Class BaseViewer
         regFont = regSetting.OpenSubKey("Font", True)
         regColor = regSetting.OpenSubKey("Color", True)
 
-        fontName = regFont.GetValue("FontName", "Courier New")
+        fontName = regFont.GetValue("FontName", DEFAULT_TEXT_FONT_NAME)
         ' The size is kept as a string and converted when the font is built; with
         ' GraphicsUnit.Pixel, 11 means 11 pixels, not points.
-        fontSize = regFont.GetValue("FontSize", "11")
+        fontSize = regFont.GetValue("FontSize", DEFAULT_TEXT_FONT_SIZE)
         boldStyle = regFont.GetValue("Bold", False)
 
         If boldStyle Then
@@ -168,7 +168,7 @@ Public Class BaseViewer
 
     End Sub
 
-    Private Sub SaveNote(ByVal tblnotes As DataTable, Optional ByVal name As String = "", Optional ByVal pid As Long = -2)
+    Private Sub SaveNote(ByVal tblnotes As DataTable, Optional ByVal name As String = "", Optional ByVal pid As Long = BADNODE_DEFAULTPID)
         Dim rowNote As DataRow
         For Each rowNote In tblnotes.Rows
             ' The note row is matched by the id shown in pnlID, so DisplayNote must have run
@@ -194,8 +194,8 @@ Public Class BaseViewer
 
         pnlName.Text = rowNote.Item("name")
 
-        ' The default of -2 leaves the parent alone, which is how Save keeps a note in its
-        ' category.
+        ' The default BADNODE_DEFAULTPID leaves the parent alone, which is how Save keeps a note in
+        ' its category.
         If pid >= 0 Then
             rowNote("pid") = pid
         End If
@@ -272,7 +272,7 @@ Public Class BaseViewer
         Dim strSrc As String = pnlName.Text
         ' Titles over 10 characters become the first 8 plus "...", e.g. "Meeting notes today" (19)
         ' gives "Meeting ...". Shorter titles leave nShortName as it was.
-        If strSrc.Length > 10 Then
+        If strSrc.Length > MAX_TAB_NAME_LENGTH Then
             nShortName = strSrc.Substring(0, 8) & "..."
             Return nShortName
         End If

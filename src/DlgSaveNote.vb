@@ -23,7 +23,7 @@ Public Class DlgSaveNote
             Me.action = action
         End Sub
         Public ReadOnly noteName As String
-        Public ReadOnly pid As Long ' -2 rmeans not select cate; -1 means not move.
+        Public ReadOnly pid As Long ' BADNODE_DEFAULTPID means no category was picked; -1 means not move.
         Public ReadOnly action As ActionType
     End Class
 #End Region 'public enum and class
@@ -149,9 +149,9 @@ Public Class DlgSaveNote
             ' The event is raised after Close, carrying the name and id captured above.
             Close()
         Else
-            ' -2 tells handlers no category was picked; Close is not called here, so the dialog
+            ' This tells handlers no category was picked; Close is not called here, so the dialog
             ' stays open.
-            pid = -2
+            pid = BADNODE_DEFAULTPID
             e = New SaveNoteEventArgs(noteName, pid, action)
             MsgBox(Resource.DIALOG_DID_NOT_SELECT_CATE)
         End If

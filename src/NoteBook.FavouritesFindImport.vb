@@ -33,9 +33,8 @@ Partial Public Class NoteBook
             End If
             rowCate = FindCateRow(tblCates, node.nid)
             rowCate("name") = inpName
-            ' With only tblCates passed, a return of 1 counts as success; the node text changes
-            ' only then, so tree and table stay in step.
-            If UpdateTable(tblCates, Nothing) = 1 Then
+            ' The node text changes only once the table is saved, so tree and table stay in step.
+            If UpdateTable(tblCates, Nothing) = CATEOK Then
                 node.nName = inpName
                 ' Node text shows name, subfolder count and note count, e.g. "Work(2,5)".
                 node.Text = node.nName + "(" & node.nSubCates & "," & node.nNotes & ")"
@@ -51,7 +50,7 @@ Partial Public Class NoteBook
         ' Cases follow the button order in the toolbar; indexes 3, 7, 10 and 13 take no action.
         Select Case tlbMain.Buttons.IndexOf(e.Button)
             Case 0
-                NewNote("*.txt")
+                NewNote(DEFAULT_NOTE_TYPE)
             Case 1
                 mnuSave_Click(sender, e)
             Case 2
@@ -101,9 +100,8 @@ Partial Public Class NoteBook
                 Exit For
             End If
         Next
-        ' UpdateTable is taken to return 2 when only tblNotes is passed and it succeeds.
         ' RejectChanges rolls back every pending change in the table, not just this row.
-        If UpdateTable(Nothing, tblNotes) = 2 Then
+        If UpdateTable(Nothing, tblNotes) = NOTEOK Then
             Return True
         Else
             'Undo change in the datatable
@@ -223,7 +221,7 @@ Partial Public Class NoteBook
         ' The list entry is removed before the save; a failed save rebuilds the list from the
         ' rolled-back table.
         rowNote("isfav") = False
-        If UpdateTable(Nothing, tblNotes) <> 2 Then
+        If UpdateTable(Nothing, tblNotes) <> NOTEOK Then
             tblNotes.RejectChanges()
             InitFavList()
         End If
@@ -422,9 +420,9 @@ Partial Public Class NoteBook
 
         '建立note行数据
         rowNewNote = tblNotes.NewRow
-        ' Names longer than 128 characters are re-prompted until one fits; cancelling drops the
-        ' import before any row is added.
-        While fileProperty(0).Length > 128
+        ' Names longer than MAX_NOTE_NAME_LENGTH are re-prompted until one fits; cancelling drops
+        ' the import before any row is added.
+        While fileProperty(0).Length > MAX_NOTE_NAME_LENGTH
             Dim tooLongName As New DlgInputBox(IMPORT_ERROR_TITLE_TOO_LONG, fileProperty(0))
             tooLongName.ShowDialog()
             If tooLongName.InputResult.isOk = False Then
@@ -453,7 +451,7 @@ Partial Public Class NoteBook
         importStream = Nothing
 
         '更新Category 相关属性
-        If UpdateTable(Nothing, tblNotes) = 2 Then
+        If UpdateTable(Nothing, tblNotes) = NOTEOK Then
             nodeNew = New NoteNode(fileProperty(0), nid, Category.nid, Today, Today, fileProperty(1), rowNewNote("length"), noteColor)
             Category.Nodes.Add(nodeNew)
             Category.nNotes += 1

@@ -77,10 +77,9 @@ Partial Public Class NoteBook
                 Exit For
             End If
         Next
-        ' The code treats 3 as the success value when both tables are passed, 1 when only
-        ' categories are passed and 2 when only notes are passed. On any other result, both tables
-        ' are rolled back because a row in either one may have changed.
-        If UpdateTable(tblCates, tblNotes) <> 3 Then
+        ' Unless both tables are saved, both are rolled back, because a row in either one may have
+        ' changed.
+        If UpdateTable(tblCates, tblNotes) <> BOTHOK Then
             tblCates.RejectChanges()
             tblNotes.RejectChanges()
         End If
@@ -108,7 +107,7 @@ Partial Public Class NoteBook
         DlgSaveNote.noteColor = noteColor
         DlgSaveNote.treePath = path
         DlgSaveNote.Text = RESOURCE.DIALOG_SAVE_MOVE_TO_TITLE
-        DlgSaveNote.MaxNoteNameLength = 128
+        DlgSaveNote.MaxNoteNameLength = MAX_NOTE_NAME_LENGTH
         DlgSaveNote.action = Global.NoteBook.DlgSaveNote.ActionType.MoveNote
         DlgSaveNote.ShowDialog()
     End Sub
@@ -134,7 +133,7 @@ Partial Public Class NoteBook
                 Exit For
             End If
         Next
-        If UpdateTable(tblCates, tblNotes) = 3 Then
+        If UpdateTable(tblCates, tblNotes) = BOTHOK Then
             ' DecreParent runs before note.Remove, while the parent link still exists.
             DecreParent(note)
             CType(note.Parent, CateNode).SetTitle()
@@ -205,7 +204,7 @@ Partial Public Class NoteBook
                 Exit For
             End If
         Next
-        If UpdateTable(tblCates, Nothing) = 1 Then
+        If UpdateTable(tblCates, Nothing) = CATEOK Then
             'delete node in tree
             DecreParent(Category)
             CType(Category.Parent, CateNode).SetTitle()
@@ -278,21 +277,21 @@ Partial Public Class NoteBook
             .Item("isfav") = False
             .Item("AddDate") = Today
             .Item("LastDate") = Today
-            ' -2 is a placeholder parent. The row is saved at once so the id is reserved, and
-            ' RemoveNewNote deletes it if the new note is discarded unsaved.
-            .Item("pid") = -2L 'temporary parentID
+            ' BADNODE_DEFAULTPID is a placeholder parent. The row is saved at once so the id is
+            ' reserved, and RemoveNewNote deletes it if the new note is discarded unsaved.
+            .Item("pid") = BADNODE_DEFAULTPID 'temporary parentID
             .Item("type") = Trim(type)
             .Item("length") = 0
         End With
         tblNotes.Rows.Add(row)
-        If UpdateTable(tblCates, tblNotes) = 3 Then
+        If UpdateTable(tblCates, tblNotes) = BOTHOK Then
             OpenNote(nid, True)
         Else
             tblNotes.RejectChanges()
         End If
     End Sub
     Private Sub mnuNewNote_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewNote.Click
-        NewNote("*.txt")
+        NewNote(DEFAULT_NOTE_TYPE)
     End Sub
     Private Sub mnuNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewPlain.Click, mnuNewHtml.Click, mnuNewXml.Click
         Dim title As String
@@ -334,7 +333,7 @@ Partial Public Class NoteBook
             nSubCates = 0
             nNotes = 0
         Next
-        If UpdateTable(tblCates, Nothing) = 1 Then
+        If UpdateTable(tblCates, Nothing) = CATEOK Then
             Return True
         Else
             tblCates.RejectChanges()
@@ -415,8 +414,8 @@ Partial Public Class NoteBook
         Dim cate As CateNode
         Dim sCurName As String
         Dim sCurID As String
-        ' -2: no category was picked, and the dialog has already said so.
-        If e.pid = -2 Then Exit Sub
+        ' No category was picked, and the dialog has already said so.
+        If e.pid = BADNODE_DEFAULTPID Then Exit Sub
         sCurName = e.noteName
         sCurID = CStr(e.pid)
 
@@ -426,7 +425,7 @@ Partial Public Class NoteBook
                     tbp.Text = tbp.viewer.MakeShortName()
                     tbp.ToolTipText = tbp.viewer.pnlName.Text
 
-                    If (UpdateTable(Nothing, tblNotes) = 2) Then
+                    If (UpdateTable(Nothing, tblNotes) = NOTEOK) Then
                         Dim cateFind As CateNode
                         cateFind = FindCateInTree(CLng(sCurID), rootNode)
                         tbp.isNew = False
@@ -484,7 +483,7 @@ Partial Public Class NoteBook
             End If
             DlgSaveNote.treePath = path
             DlgSaveNote.Text = curTabPage.viewer.pnlName.Text
-            DlgSaveNote.MaxNoteNameLength = 128
+            DlgSaveNote.MaxNoteNameLength = MAX_NOTE_NAME_LENGTH
             DlgSaveNote.action = Global.NoteBook.DlgSaveNote.ActionType.NewNote
             ' The dialog's SaveNote saves the selected tab.
             Viewers.SelectedTab = curTabPage
@@ -497,7 +496,7 @@ Partial Public Class NoteBook
             ' The tab caption changes before the table update, so it can show the new name even if
             ' the update fails.
             curTabPage.Text = curTabPage.viewer.MakeShortName()
-            If UpdateTable(Nothing, tblNotes) = 2 Then
+            If UpdateTable(Nothing, tblNotes) = NOTEOK Then
                 nd = FindNoteInTree(CLng(curTabPage.viewer.pnlID.Text), rootNode)
                 If Not nd Is Nothing Then
                     nd.nName = curTabPage.viewer.pnlName.Text
@@ -553,7 +552,7 @@ Partial Public Class NoteBook
         row = FindNoteRow(tblNotes, id)
         row.Delete()
 
-        If UpdateTable(Nothing, tblNotes) <> 2 Then
+        If UpdateTable(Nothing, tblNotes) <> NOTEOK Then
             tblNotes.RejectChanges()
         End If
         InitFavList()
@@ -741,9 +740,9 @@ Partial Public Class NoteBook
             ' InputBox returns an empty string on Cancel, so cancelling or entering blanks leaves
             ' the name unchanged.
             If Not strNewName.Trim = "" Then
-                ' 128 matches MaxNoteNameLength in the save dialog.
-                If strNewName.Length > 128 Then
-                    MsgBox(RESOURCE.RENAME_FAILED_TOO_LONG & 128.ToString)
+                ' The same limit as MaxNoteNameLength in the save dialog.
+                If strNewName.Length > MAX_NOTE_NAME_LENGTH Then
+                    MsgBox(RESOURCE.RENAME_FAILED_TOO_LONG & MAX_NOTE_NAME_LENGTH.ToString)
                     Exit Sub
                 End If
                 ' Only the viewer is changed here. The new name reaches the table and the tree

@@ -169,10 +169,10 @@ Partial Public Class NoteBook
             Dim strFontName, strFontSize As String
             regFont = SReg.OpenSubKey(regSetting, "Font")
             With regFont
-                strFontName = .GetValue("IFontName", "Courier New")
+                strFontName = .GetValue("IFontName", DEFAULT_INTERFACE_FONT_NAME)
                 ' Stored as text and converted with CSng, so a non-numeric value throws here. The
                 ' size is taken in pixels, not points.
-                strFontSize = .GetValue("IFontSize", "11")
+                strFontSize = .GetValue("IFontSize", DEFAULT_INTERFACE_FONT_SIZE)
                 initFont = New Font(strFontName, CSng(strFontSize), FontStyle.Regular, GraphicsUnit.Pixel)
 
                 Me.Font = initFont
@@ -330,12 +330,12 @@ Partial Public Class NoteBook
 
     End Sub
     ''' <summary>
-    ''' Returns 3 minus 1 if the category save fails or is not requested, and minus 2 for notes. So
-    ''' 3 means both were saved, 1 only categories, 2 only notes, 0 neither. A non-null argument
-    ''' only requests the save: tblCates and tblNotes are always the tables written.
+    ''' Returns BOTHOK less CATEOK if the category save fails or is not requested, and less NOTEOK
+    ''' for notes, so UPDATEFAILED when neither was saved. A non-null argument only requests the
+    ''' save: tblCates and tblNotes are always the tables written.
     ''' </summary>
     Private Function UpdateTable(Optional ByVal CatesTable As DataTable = Nothing, Optional ByVal NotesTable As DataTable = Nothing) As Integer
-        Dim Ret As Integer = 3
+        Dim Ret As Integer = BOTHOK
         If CatesTable IsNot Nothing Then
             Try
                 connData.Open()
@@ -343,12 +343,12 @@ Partial Public Class NoteBook
                 tblCates.AcceptChanges()
             Catch exp As Exception
                 MsgBox(exp.ToString, MsgBoxStyle.OKOnly, DATA_BASE_ERROR)
-                Ret = Ret - 1
+                Ret = Ret - CATEOK
             Finally
                 If connData.State = ConnectionState.Open Then connData.Close()
             End Try
         Else
-            Ret = Ret - 1
+            Ret = Ret - CATEOK
 
         End If
 
@@ -359,12 +359,12 @@ Partial Public Class NoteBook
                 tblNotes.AcceptChanges()
             Catch exp As Exception
                 MsgBox(exp.ToString, MsgBoxStyle.OKOnly, DATA_BASE_ERROR)
-                Ret = Ret - 2
+                Ret = Ret - NOTEOK
             Finally
                 If connData.State = ConnectionState.Open Then connData.Close()
             End Try
         Else
-            Ret = Ret - 2
+            Ret = Ret - NOTEOK
         End If
         Return Ret
 
@@ -586,9 +586,8 @@ Partial Public Class NoteBook
 
         tblCates.Rows.Add(rowCate)
 
-        ' With no notes table passed, 2 is already subtracted, so 1 means the new category row
-        ' reached the database.
-        If UpdateTable(tblCates) = 1 Then
+        ' CATEOK means the new category row reached the database.
+        If UpdateTable(tblCates) = CATEOK Then
             Dim nodeNewCate As CateNode
 
             nodeNewCate = New CateNode(rowCate("name"), rowCate("ID"), rowCate("PID"), rowCate("AddDate"), rowCate("LastDate"), _

@@ -32,10 +32,10 @@ Public Class frmSetting
         gpbLang.Text = Resource.SETTING_GENERAL_LANGUAGE
         btnClearTempFile.Text = Resource.SETTING_GENERAL_CLEAR_TEMP_FILE
 
-        txtIFontName.Text = "Courier New"
-        txtIFontSize.Text = "11"
-        txtFontName.Text = "Courier New"
-        txtFontSize.Text = "11"
+        txtIFontName.Text = DEFAULT_INTERFACE_FONT_NAME
+        txtIFontSize.Text = DEFAULT_INTERFACE_FONT_SIZE
+        txtFontName.Text = DEFAULT_TEXT_FONT_NAME
+        txtFontSize.Text = DEFAULT_TEXT_FONT_SIZE
         tbpFont.Text = Resource.SETTING_FONT_TITLE
         gpbFontUI.Text = Resource.SETTING_FONT_UI_TITLE
         lblUIFontName.Text = Resource.SETTING_FONT_UI_FONT_NAME
@@ -115,10 +115,10 @@ Public Class frmSetting
             '字体
             regFont = ControlsLib.SReg.OpenSubKey(regSetting, "Font")
             With regFont
-                txtIFontName.Text = .GetValue("IFontName", "Courier New")
-                txtIFontSize.Text = .GetValue("IFontSize", "11")
-                txtFontName.Text = .GetValue("FontName", "Courier New")
-                txtFontSize.Text = .GetValue("FontSize", "11")
+                txtIFontName.Text = .GetValue("IFontName", DEFAULT_INTERFACE_FONT_NAME)
+                txtIFontSize.Text = .GetValue("IFontSize", DEFAULT_INTERFACE_FONT_SIZE)
+                txtFontName.Text = .GetValue("FontName", DEFAULT_TEXT_FONT_NAME)
+                txtFontSize.Text = .GetValue("FontSize", DEFAULT_TEXT_FONT_SIZE)
                 ckbBold.Checked = .GetValue("Bold", False)
             End With
 
