@@ -3,7 +3,7 @@ Imports System.Text
 Imports System.Data.OleDb
 Imports Microsoft.Win32
 Imports ControlsLib
-Imports Toolkits
+Imports ToolKits
 
 
 ''' <summary>
@@ -78,10 +78,10 @@ Public Class BaseViewer
         pnlType.ToolTipText = BASE_VIEWER_STATUS_NOTE_TYPE
         pnlLength.ToolTipText = BASE_VIEWER_STATUS_NOTE_LENGTH
 
-        rootPath = SREG.RegisterSoftwareName(SOFTWARE_NAME)
+        rootPath = SReg.RegisterSoftwareName(SOFTWARE_NAME)
         ' regSetting must be open before InitVeiwer runs, so InitVeiwer cannot be called before
         ' the control has loaded.
-        regSetting = SREG.OpenSubKey(rootPath & "\Setting", True)
+        regSetting = SReg.OpenSubKey(rootPath & "\Setting", True)
 
         InitVeiwer()
 

@@ -106,7 +106,7 @@ Partial Public Class NoteBook
         DlgSaveNote.cateColor = cateColor
         DlgSaveNote.noteColor = noteColor
         DlgSaveNote.treePath = path
-        DlgSaveNote.Text = RESOURCE.DIALOG_SAVE_MOVE_TO_TITLE
+        DlgSaveNote.Text = Resource.DIALOG_SAVE_MOVE_TO_TITLE
         DlgSaveNote.MaxNoteNameLength = MAX_NOTE_NAME_LENGTH
         DlgSaveNote.action = Global.NoteBook.DlgSaveNote.ActionType.MoveNote
         DlgSaveNote.ShowDialog()
@@ -115,7 +115,7 @@ Partial Public Class NoteBook
     Private Sub mnuDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
         Dim node As MyNode
         node = Tree.SelectedNode
-        If MsgBox(RESOURCE.REMOVE_CONFIRM & """" & node.Text & """", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+        If MsgBox(Resource.REMOVE_CONFIRM & """" & node.Text & """", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             If Not node.isCate Then
                 DelNote(node)
             ElseIf node.isCate Then
@@ -163,7 +163,7 @@ Partial Public Class NoteBook
         Dim childNodes() As TreeNode
         ' A category without a parent is the root, and the root is never deleted.
         If Category.Parent Is Nothing Then
-            MsgBox(RESOURCE.REMOVE_ROOT)
+            MsgBox(Resource.REMOVE_ROOT)
             Exit Function
         End If
         ' The children are copied into an array first because DelNote and DelCate remove nodes
@@ -464,7 +464,7 @@ Partial Public Class NoteBook
                 If node IsNot cate And Not IsMySon(node, cate) Then
                     MoveNode(node, cate)
                 Else
-                    MsgBox(RESOURCE.DIALOG_SAVE_MOVE_TO_WRONG_NODE, , RESOURCE.SOFTWARE_NAME)
+                    MsgBox(Resource.DIALOG_SAVE_MOVE_TO_WRONG_NODE, , Resource.SOFTWARE_NAME)
                 End If
         End Select
     End Sub
@@ -562,10 +562,10 @@ Partial Public Class NoteBook
         Dim strAsk As String
         Dim vrtMsgResult As MsgBoxResult
         If curTabPage.viewer.isChanged Then
-            strAsk = "'" & curTabPage.viewer.pnlName.Text & "'" & RESOURCE.ASK_FOR_SAVE_MODIFY
+            strAsk = "'" & curTabPage.viewer.pnlName.Text & "'" & Resource.ASK_FOR_SAVE_MODIFY
 
             vrtMsgResult = MessageBox.Show(Me, strAsk, _
-                                           RESOURCE.SOFTWARE_NAME, _
+                                           Resource.SOFTWARE_NAME, _
                                          MessageBoxButtons.YesNoCancel, _
                                          MessageBoxIcon.Question)
             Select Case vrtMsgResult
@@ -578,7 +578,7 @@ Partial Public Class NoteBook
                         curTabPage.Dispose()
                         Viewers.TabPages.Remove(curTabPage)
                     Else
-                        MsgBox(RESOURCE.SAVE_FAILED)
+                        MsgBox(Resource.SAVE_FAILED)
                         Return False
                     End If
                 Case MsgBoxResult.No
@@ -666,7 +666,7 @@ Partial Public Class NoteBook
     Private Sub SaveSoftwareToReg()
         Dim regSetting As Microsoft.Win32.RegistryKey
         Dim regGeneral As Microsoft.Win32.RegistryKey
-        rootPath = SReg.RegisterSoftwareName(RESOURCE.SOFTWARE_NAME)
+        rootPath = SReg.RegisterSoftwareName(Resource.SOFTWARE_NAME)
 
         If Not rootPath = "" Then
             regRoot = SReg.OpenSubKey(rootPath, True)
@@ -736,13 +736,13 @@ Partial Public Class NoteBook
         Dim noteTBP As NoteTabPage
         noteTBP = CType(Viewers.SelectedTab, NoteTabPage)
         If Not Viewers.SelectedTab Is Nothing Then
-            strNewName = InputBox(RESOURCE.RENAME_NOTE_NAME, RESOURCE.SOFTWARE_NAME, noteTBP.viewer.pnlName.Text)
+            strNewName = InputBox(Resource.RENAME_NOTE_NAME, Resource.SOFTWARE_NAME, noteTBP.viewer.pnlName.Text)
             ' InputBox returns an empty string on Cancel, so cancelling or entering blanks leaves
             ' the name unchanged.
             If Not strNewName.Trim = "" Then
                 ' The same limit as MaxNoteNameLength in the save dialog.
                 If strNewName.Length > MAX_NOTE_NAME_LENGTH Then
-                    MsgBox(RESOURCE.RENAME_FAILED_TOO_LONG & MAX_NOTE_NAME_LENGTH.ToString)
+                    MsgBox(Resource.RENAME_FAILED_TOO_LONG & MAX_NOTE_NAME_LENGTH.ToString)
                     Exit Sub
                 End If
                 ' Only the viewer is changed here. The new name reaches the table and the tree
