@@ -90,7 +90,7 @@ Public Class BaseViewer
     Public Sub InitVeiwer()
         Dim fontName, fontSize As String
         Dim boldStyle As Boolean
-        Dim fontStyle As System.Drawing.Font
+        Dim editorFont As System.Drawing.Font
         Dim regFont, regColor As RegistryKey
 
         ' The Setting\Font and Setting\Color subkeys must exist; a missing Font key fails here,
@@ -105,16 +105,16 @@ Public Class BaseViewer
         boldStyle = regFont.GetValue("Bold", False)
 
         If boldStyle Then
-            fontStyle = New System.Drawing.Font(fontName, fontSize, _
+            editorFont = New System.Drawing.Font(fontName, fontSize, _
                         System.Drawing.FontStyle.Bold, _
                         System.Drawing.GraphicsUnit.Pixel)
         Else
-            fontStyle = New System.Drawing.Font(fontName, fontSize, _
+            editorFont = New System.Drawing.Font(fontName, fontSize, _
                         System.Drawing.FontStyle.Regular, _
                         System.Drawing.GraphicsUnit.Pixel)
         End If
         Try
-            txtSource.Font = fontStyle
+            txtSource.Font = editorFont
             ' Colours are stored as ARGB integers.
             txtSource.ForeColor = Color.FromArgb(regColor.GetValue("EditorForeColor", Color.Black.ToArgb))
             txtSource.BackColor = Color.FromArgb(regColor.GetValue("EditorBackColor", Color.White.ToArgb))

@@ -65,13 +65,13 @@ Public Class DlgSaveNote
 #End Region
 
 #Region "dialog events"
-    Private Sub SaveNewNote_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DlgSaveNote_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         btnOk.Text = Resource.COMMON_BUTTON_OK
         btnCancel.Text = Resource.COMMON_BUTTON_CANCEL
         InitDialog()
     End Sub
 
-    Private Sub SaveNewNote_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+    Private Sub DlgSaveNote_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
         ' Rebuilt from the table on each show, picking up rows changed while hidden. Set treePath
         ' before showing. Not on hiding, which keeps the category picked for SaveNote, nor on a
         ' return from another window, which keeps the category the user picked.

@@ -374,15 +374,15 @@ Partial Public Class NoteBook
         Dim fileName(1) As String
         If filePath <> "" Then
             Dim riStartPosition As Integer
-            Dim riEndPisition As Integer
+            Dim riEndPosition As Integer
             Dim riWidth As Integer
             Dim riProbableWidth As Integer
             riStartPosition = filePath.LastIndexOfAny("\/".ToCharArray) + 1
-            riEndPisition = filePath.LastIndexOf(".")
+            riEndPosition = filePath.LastIndexOf(".")
             ' With no dot in the file's own name, the whole name is taken and the type is "*".
-            If riEndPisition < riStartPosition Then riEndPisition = filePath.Length
+            If riEndPosition < riStartPosition Then riEndPosition = filePath.Length
             riWidth = filePath.Length - riStartPosition
-            riProbableWidth = filePath.Length - riEndPisition
+            riProbableWidth = filePath.Length - riEndPosition
             ' Worked example for "C:\docs\a.txt": start 8, dot 9, riWidth 5, riProbableWidth 4, so
             ' the name is the 1 character "a" and the type is "*.txt".
             fileName(0) = filePath.Substring(riStartPosition, riWidth - riProbableWidth)
@@ -391,7 +391,7 @@ Partial Public Class NoteBook
             End If
             ' The type keeps the leading dot behind a "*", in the same "*.ext" form that NewNote
             ' and ExportNote use.
-            fileName(1) = "*" + filePath.Substring(riEndPisition, riProbableWidth)
+            fileName(1) = "*" + filePath.Substring(riEndPosition, riProbableWidth)
             Return fileName
         End If
     End Function

@@ -664,15 +664,15 @@ Partial Public Class NoteBook
 
     End Sub
     Private Sub SaveSoftwareToReg()
-        Dim regSetting As Microsoft.Win32.RegistryKey
+        Dim regCommon As Microsoft.Win32.RegistryKey
         Dim regGeneral As Microsoft.Win32.RegistryKey
         rootPath = SReg.RegisterSoftwareName(Resource.SOFTWARE_NAME)
 
         If Not rootPath = "" Then
             regRoot = SReg.OpenSubKey(rootPath, True)
 
-            regSetting = CType(SReg.OpenSubKey(regRoot, "common"), Microsoft.Win32.RegistryKey)
-            With regSetting
+            regCommon = SReg.OpenSubKey(regRoot, "common")
+            With regCommon
                 If Me.WindowState = FormWindowState.Maximized Then
                     .SetValue("MaxOrNot", True)
                 Else

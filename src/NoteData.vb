@@ -64,9 +64,9 @@ Public Class NoteData
     Public Function SetNoteText(ByVal id As Long, ByVal noteText As String) As Long
         If Me.nConnData.State = ConnectionState.Closed Then Me.nConnData.Open()
         Dim nc As New OleDb.OleDbCommand
-        Dim state As String = "Update Notes set NoteText=? where id=" & id
+        Dim statement As String = "Update Notes set NoteText=? where id=" & id
         nCommand.Connection = nConnData
-        nCommand.CommandText = state
+        nCommand.CommandText = statement
         ' Parameters are cleared before and after because nCommand is shared with methods that
         ' set only CommandText.
         nCommand.Parameters.Clear()

@@ -314,7 +314,7 @@ Public Class frmSetting
     ''' Handles the interface font button. The interface font is always shown as Regular, since its
     ''' bold setting is not kept.
     ''' </summary>
-    Private Sub btnFontSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIFontSelect.Click
+    Private Sub btnIFontSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnIFontSelect.Click
         FontDialog.Font = New Font(New FontFamily(txtIFontName.Text), Single.Parse(txtIFontSize.Text), FontStyle.Regular)
         If FontDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
             txtIFontName.Text = FontDialog.Font.Name
@@ -327,7 +327,7 @@ Public Class frmSetting
     ''' Handles the editor font button. The bold checkbox goes into the dialog and is taken back
     ''' from it.
     ''' </summary>
-    Private Sub btnFontSelect_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFontSelect.Click
+    Private Sub btnFontSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFontSelect.Click
         If ckbBold.Checked Then
             FontDialog.Font = New Font(New FontFamily(txtFontName.Text), Single.Parse(txtFontSize.Text), FontStyle.Bold)
         Else
