@@ -281,11 +281,9 @@ Public Class BaseViewer
 
     Public Sub FilterText(ByVal patterns As ArrayList)
         Dim strSource As String
-        Dim tempFilter As HtmlFilter
 
         strSource = txtSource.Text
-        tempFilter = New HtmlFilter
-        strSource = tempFilter.Filter(strSource, patterns, System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Singleline)
+        strSource = New HtmlFilter().Filter(strSource, patterns, System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Singleline)
 
 
         txtSource.Text = strSource

@@ -32,7 +32,7 @@ Partial Public Class HtmlViewer
     Private Function MakeTempFile() As String
         Dim nFileName As String
         ' Substring(1) drops the first character of the type text, so empty type text throws.
-        nFileName = Application.StartupPath & "/Temp/" & Me.pnlID.Text.ToString & _
+        nFileName = Application.StartupPath & "/Temp/" & Me.pnlID.Text & _
                      (Me.pnlType.Text.Substring(1, Me.pnlType.Text.Length - 1))
         If Not FileTools.CheckFolder(nFileName) Then
             MakeTempFile = Nothing

@@ -457,14 +457,12 @@ Partial Public Class NoteBook
             Category.nNotes += 1
             Dim noteFinal As String
             noteFinal = noteText
-            Dim obj As Object
             Dim regKeyFilters As Microsoft.Win32.RegistryKey
             regKeyFilters = SReg.OpenSubKey(regSetting, "Filters")
             ' Filtering on import defaults to off when the registry value is missing, while each
             ' filter type below defaults to on.
             If regKeyFilters.GetValue("FilterWhenImport", False) = True Then
-                obj = New HtmlFilter
-                noteFinal = obj.Filter(noteText, GetFilterPatternList())
+                noteFinal = New HtmlFilter().Filter(noteText, GetFilterPatternList())
             End If
             Dim aNote As NoteData = New NoteData(connData)
             If aNote.SetNoteText(nid, noteFinal) Then

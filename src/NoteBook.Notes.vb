@@ -48,17 +48,12 @@ Partial Public Class NoteBook
         End If
         For Each row In tbl.Rows
             If row("id") = node.nid Then
-                Dim tmpCate As CateNode
                 If node.isCate Then
-                    tmpCate = node.Parent
-                    tmpCate.nSubCates -= 1
-                    tmpCate = DestCate
-                    tmpCate.nSubCates += 1
+                    CType(node.Parent, CateNode).nSubCates -= 1
+                    DestCate.nSubCates += 1
                 Else
-                    tmpCate = node.Parent
-                    tmpCate.nNotes -= 1
-                    tmpCate = DestCate
-                    tmpCate.nNotes += 1
+                    CType(node.Parent, CateNode).nNotes -= 1
+                    DestCate.nNotes += 1
                 End If
                 ' SetTitle on the old parent and the counter changes above must run before Remove,
                 ' because node.Parent is Nothing once the node is detached.
@@ -688,7 +683,7 @@ Partial Public Class NoteBook
                 .SetValue("TreeView", pnlLeft.Visible)
                 ' The start path is stored only when ExpandWhenStart is true (true if the value is
                 ' missing) and a tree node is selected.
-                If CBool(.GetValue("ExpandWhenStart", True) = True And Tree.SelectedNode Is Nothing = False) Then
+                If .GetValue("ExpandWhenStart", True) = True And Tree.SelectedNode Is Nothing = False Then
                     .SetValue("TreeStartPath", Tree.SelectedNode.FullPath())
                 End If
             End With
@@ -747,11 +742,11 @@ Partial Public Class NoteBook
                 End If
                 ' Only the viewer is changed here. The new name reaches the table and the tree
                 ' when the note is saved, because it is marked Changed.
-                CType(Viewers.SelectedTab, NoteTabPage).viewer.pnlName.Text = strNewName
-                CType(Viewers.SelectedTab, NoteTabPage).viewer.isChanged = True
-                CType(Viewers.SelectedTab, NoteTabPage).viewer.pnlChange.Text = "Changed"
-                Viewers.SelectedTab.Text = CType(Viewers.SelectedTab, NoteTabPage).viewer.MakeShortName
-                Viewers.SelectedTab.ToolTipText = CType(Viewers.SelectedTab, NoteTabPage).viewer.pnlName.Text
+                noteTBP.viewer.pnlName.Text = strNewName
+                noteTBP.viewer.isChanged = True
+                noteTBP.viewer.pnlChange.Text = "Changed"
+                noteTBP.Text = noteTBP.viewer.MakeShortName
+                noteTBP.ToolTipText = noteTBP.viewer.pnlName.Text
             End If
         End If
     End Sub

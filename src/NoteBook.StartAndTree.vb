@@ -86,14 +86,12 @@ Partial Public Class NoteBook
         mnuItem = New MenuItem("-")
         mnuTree.MenuItems.Add(mnuItem)
 
-        Dim tmpMnuItem As MenuItem
         Dim i As Integer
 
         ' Copies every File menu item except the last two. With 8 items, indexes 0 to 5 are
         ' copied.
         For i = 0 To mnuFile.MenuItems.Count - 3
-            tmpMnuItem = mnuFile.MenuItems(i)
-            mnuItem = tmpMnuItem.CloneMenu
+            mnuItem = mnuFile.MenuItems(i).CloneMenu
             mnuTree.MenuItems.Add(mnuItem)
         Next
     End Sub
@@ -609,7 +607,7 @@ Partial Public Class NoteBook
     ''' </summary>
     Private Function CateExist(ByVal newCateName As String, ByVal Category As CateNode) As Boolean
 
-        Dim rowTraveller As DataRow = FindParentCateRow(tblCates, Category.nid)
+        Dim rowTraveller As DataRow
         For Each rowTraveller In tblCates.Rows
             If rowTraveller("PID") = Category.nid Then
                 If Trim(CType(rowTraveller("name"), String)) = Trim(newCateName) Then

@@ -96,7 +96,7 @@ Partial Public Class NoteBook
         frmSetting = New frmSetting()
         Tree.Focus()
         ' The settings form opens only when a tree node is selected.
-        If Not Tree.SelectedNode Is Nothing Then frmSetting.ShowDialog(CType(Me, System.Windows.Forms.IWin32Window))
+        If Not Tree.SelectedNode Is Nothing Then frmSetting.ShowDialog(Me)
     End Sub
 
     Private Sub settingSaved(ByVal sender As Object) Handles frmSetting.settingSaved

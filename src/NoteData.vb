@@ -63,7 +63,6 @@ Public Class NoteData
     End Function
     Public Function SetNoteText(ByVal id As Long, ByVal noteText As String) As Long
         If Me.nConnData.State = ConnectionState.Closed Then Me.nConnData.Open()
-        Dim nc As New OleDb.OleDbCommand
         Dim statement As String = "Update Notes set NoteText=? where id=" & id
         nCommand.Connection = nConnData
         nCommand.CommandText = statement
